@@ -1,0 +1,142 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmExpenditureDetails2Insert
+    Inherits System.Windows.Forms.Form
+
+    'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Windows フォーム デザイナで必要です。
+    Private components As System.ComponentModel.IContainer
+
+    'メモ: 以下のプロシージャは Windows フォーム デザイナで必要です。
+    'Windows フォーム デザイナを使用して変更できます。  
+    'コード エディタを使って変更しないでください。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.内容 = New System.Windows.Forms.TextBox()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.個数 = New System.Windows.Forms.TextBox()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.金額 = New System.Windows.Forms.TextBox()
+        Me.支出明細登録 = New System.Windows.Forms.Button()
+        Me.ComboBox1 = New System.Windows.Forms.ComboBox()
+        Me.SuspendLayout()
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(12, 41)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(37, 15)
+        Me.Label1.TabIndex = 1
+        Me.Label1.Text = "内容"
+        '
+        '内容
+        '
+        Me.内容.Location = New System.Drawing.Point(55, 41)
+        Me.内容.MaxLength = 25
+        Me.内容.Name = "内容"
+        Me.内容.Size = New System.Drawing.Size(295, 22)
+        Me.内容.TabIndex = 2
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(12, 69)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(37, 15)
+        Me.Label2.TabIndex = 3
+        Me.Label2.Text = "個数"
+        '
+        '個数
+        '
+        Me.個数.ImeMode = System.Windows.Forms.ImeMode.Off
+        Me.個数.Location = New System.Drawing.Point(55, 69)
+        Me.個数.MaxLength = 3
+        Me.個数.Name = "個数"
+        Me.個数.Size = New System.Drawing.Size(40, 22)
+        Me.個数.TabIndex = 4
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.Location = New System.Drawing.Point(101, 69)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(37, 15)
+        Me.Label3.TabIndex = 5
+        Me.Label3.Text = "金額"
+        '
+        '金額
+        '
+        Me.金額.ImeMode = System.Windows.Forms.ImeMode.Off
+        Me.金額.Location = New System.Drawing.Point(144, 69)
+        Me.金額.MaxLength = 8
+        Me.金額.Name = "金額"
+        Me.金額.Size = New System.Drawing.Size(120, 22)
+        Me.金額.TabIndex = 6
+        '
+        '支出明細登録
+        '
+        Me.支出明細登録.Enabled = False
+        Me.支出明細登録.Location = New System.Drawing.Point(356, 41)
+        Me.支出明細登録.Name = "支出明細登録"
+        Me.支出明細登録.Size = New System.Drawing.Size(114, 50)
+        Me.支出明細登録.TabIndex = 7
+        Me.支出明細登録.Text = "支出明細登録"
+        Me.支出明細登録.UseVisualStyleBackColor = True
+        '
+        'ComboBox1
+        '
+        Me.ComboBox1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBox1.Font = New System.Drawing.Font("MS UI Gothic", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.ComboBox1.FormattingEnabled = True
+        Me.ComboBox1.IntegralHeight = False
+        Me.ComboBox1.Items.AddRange(New Object() {"食費", "外食費", "住居", "医療衛生", "交通通信", "教養娯楽", "ペット", "その他"})
+        Me.ComboBox1.Location = New System.Drawing.Point(12, 12)
+        Me.ComboBox1.Name = "ComboBox1"
+        Me.ComboBox1.Size = New System.Drawing.Size(458, 23)
+        Me.ComboBox1.TabIndex = 0
+        '
+        'frmExpenditureDetails2Insert
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(8.0!, 15.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(484, 104)
+        Me.Controls.Add(Me.ComboBox1)
+        Me.Controls.Add(Me.支出明細登録)
+        Me.Controls.Add(Me.金額)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.個数)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.内容)
+        Me.Controls.Add(Me.Label1)
+        Me.Font = New System.Drawing.Font("MS UI Gothic", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.Margin = New System.Windows.Forms.Padding(4)
+        Me.MaximizeBox = False
+        Me.Name = "frmExpenditureDetails2Insert"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "支出明細登録"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents 内容 As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents 個数 As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents 金額 As System.Windows.Forms.TextBox
+    Friend WithEvents 支出明細登録 As System.Windows.Forms.Button
+    Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
+End Class
