@@ -1,0 +1,137 @@
+Imports System.Data.SqlServerCe
+Imports System.IO
+
+''' <summary>
+''' Creates one month's budget book: its DateTable row and a row of zeros in TotalTable,
+''' ExpenditureTable and FixExpenditureTable. The main window's year list is rebuilt on close.
+''' </summary>
+Public Class frmHouseInsert
+
+    Dim intInsertCheck As Integer = 0 '家計簿を作成したか
+
+    '閉じたときの処理
+    Private Sub frmHouseInsert_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+
+        If intInsertCheck = 1 Then
+
+            Cursor.Current = Cursors.WaitCursor
+
+            Try
+
+                frmMainX.年.Items.Clear()
+                frmMainX.月.Items.Clear()
+
+                Dim cn As New SqlCeConnection
+                cn.ConnectionString = "Data Source=" & Path.GetFullPath("./Database1.sdf") & ";"
+                cn.Open()
+
+                Dim Command As New SqlCeCommand("SELECT * FROM DateTable ORDER BY Line1", cn)
+                Dim Reader As SqlCeDataReader = Command.ExecuteReader()
+                Dim MM As String = Nothing
+
+                ' Each year is added once, as in frmHouseDelete.
+                Do While Reader.Read()
+                    If MM = Nothing OrElse MM <> Reader.GetString(1) Then
+                        MM = Reader.GetString(1)
+                        frmMainX.年.Items.Add(MM)
+                    End If
+                Loop
+
+                cn.Close()
+                cn.Dispose()
+
+                frmMainX.家計簿削除DToolStripMenuItem.Enabled = True
+                frmMainX.年.Enabled = True
+                frmMainX.月.Enabled = True
+
+            Catch ex As Exception
+
+                WriteLog("[家計簿作成1]", ex)
+
+            End Try
+
+            Cursor.Current = Cursors.Default
+
+        End If
+
+    End Sub
+
+    '表示時
+    Private Sub frmHouseInsert_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+
+        年.Value = Date.Now.Year
+        月.Value = Date.Now.Month
+
+    End Sub
+
+    '家計簿作成
+    Private Sub 家計簿作成_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 家計簿作成.Click
+
+        Dim blnSuccess As Boolean = False
+
+        Cursor.Current = Cursors.WaitCursor
+
+        Try
+
+            ' The month key is the year followed by the month padded to two digits: 2026 and 3 give
+            ' "202603". DateTable keeps the month without a leading zero, as 月 lists it.
+            Dim strKey As String = CStr(年.Value) & CStr(月.Value).PadLeft(2, "0"c)
+
+            Dim cn As New SqlCeConnection
+            cn.ConnectionString = "Data Source=" & Path.GetFullPath("./Database1.sdf") & ";"
+            cn.Open()
+
+            Dim Command As New SqlCeCommand("SELECT * FROM DateTable WHERE Line1=@Line1", cn)
+            Command.Parameters.AddWithValue("@Line1", strKey)
+
+            ' A month that already has a book is not made twice.
+            If Command.ExecuteReader().Read() Then
+                cn.Close()
+                cn.Dispose()
+                Cursor.Current = Cursors.Default
+                MsgBox("家計簿「" & strKey & "」は既に作成されています。", MsgBoxStyle.Exclamation, "メッセージ")
+                Exit Sub
+            End If
+
+            Command = New SqlCeCommand("INSERT INTO DateTable(Line1,Line2,Line3) VALUES(@Line1,@Line2,@Line3)", cn)
+            Command.Parameters.AddWithValue("@Line1", strKey)
+            Command.Parameters.AddWithValue("@Line2", CStr(年.Value))
+            Command.Parameters.AddWithValue("@Line3", CStr(月.Value))
+            Command.ExecuteNonQuery()
+
+            Command = New SqlCeCommand("INSERT INTO TotalTable VALUES(@Line1,@Zero,@Zero,@Zero,@Zero)", cn)
+            Command.Parameters.AddWithValue("@Line1", strKey)
+            Command.Parameters.AddWithValue("@Zero", "0")
+            Command.ExecuteNonQuery()
+
+            Command = New SqlCeCommand("INSERT INTO ExpenditureTable VALUES(@Line1,@Zero,@Zero,@Zero,@Zero,@Zero,@Zero,@Zero,@Zero)", cn)
+            Command.Parameters.AddWithValue("@Line1", strKey)
+            Command.Parameters.AddWithValue("@Zero", "0")
+            Command.ExecuteNonQuery()
+
+            Command = New SqlCeCommand("INSERT INTO FixExpenditureTable VALUES(@Line1,@Zero,@Zero,@Zero,@Zero,@Zero,@Zero,@Zero,@Zero,@Zero,@Zero)", cn)
+            Command.Parameters.AddWithValue("@Line1", strKey)
+            Command.Parameters.AddWithValue("@Zero", "0")
+            Command.ExecuteNonQuery()
+
+            cn.Close()
+            cn.Dispose()
+
+            intInsertCheck = 1
+            blnSuccess = True
+
+        Catch ex As Exception
+
+            WriteLog("[家計簿作成2]", ex)
+
+        End Try
+
+        Cursor.Current = Cursors.Default
+
+        If blnSuccess Then
+            MsgBox("家計簿作成が完了しました。", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "メッセージ")
+        End If
+
+    End Sub
+
+End Class
