@@ -133,6 +133,7 @@ Public Class frmExpenditureDetails
         Dim f As New frmExpenditureDetails2
         frmExpenditureDetailsX = Me
         f.ShowDialog()
+        f.Dispose()
 
     End Sub
 

@@ -329,6 +329,7 @@ Public Class frmExpenditureDetails2
         frmExpenditureDetails2X = Me
 
         objF.ShowDialog()
+        objF.Dispose()
 
     End Sub
 
@@ -344,6 +345,7 @@ Public Class frmExpenditureDetails2
         frmExpenditureDetails2X = Me
 
         objF.ShowDialog()
+        objF.Dispose()
 
     End Sub
 

@@ -22,24 +22,21 @@ Partial Class frmHouseInsert
     'コード エディターを使って変更しないでください。
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.年 = New System.Windows.Forms.NumericUpDown()
+        Me.年 = New System.Windows.Forms.TextBox()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.月 = New System.Windows.Forms.NumericUpDown()
+        Me.月 = New System.Windows.Forms.TextBox()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.家計簿作成 = New System.Windows.Forms.Button()
-        CType(Me.年, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.月, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
         '年
         '
         Me.年.Location = New System.Drawing.Point(12, 12)
-        Me.年.Maximum = New Decimal(New Integer() {9999, 0, 0, 0})
-        Me.年.Minimum = New Decimal(New Integer() {1000, 0, 0, 0})
+        Me.年.ImeMode = System.Windows.Forms.ImeMode.Off
+        Me.年.MaxLength = 4
         Me.年.Name = "年"
         Me.年.Size = New System.Drawing.Size(80, 22)
         Me.年.TabIndex = 0
-        Me.年.Value = New Decimal(New Integer() {1000, 0, 0, 0})
         '
         'Label1
         '
@@ -53,12 +50,11 @@ Partial Class frmHouseInsert
         '月
         '
         Me.月.Location = New System.Drawing.Point(126, 12)
-        Me.月.Maximum = New Decimal(New Integer() {12, 0, 0, 0})
-        Me.月.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
+        Me.月.ImeMode = System.Windows.Forms.ImeMode.Off
+        Me.月.MaxLength = 2
         Me.月.Name = "月"
         Me.月.Size = New System.Drawing.Size(50, 22)
         Me.月.TabIndex = 2
-        Me.月.Value = New Decimal(New Integer() {1, 0, 0, 0})
         '
         'Label2
         '
@@ -95,15 +91,13 @@ Partial Class frmHouseInsert
         Me.Name = "frmHouseInsert"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "家計簿作成"
-        CType(Me.年, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.月, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents 年 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents 年 As System.Windows.Forms.TextBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents 月 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents 月 As System.Windows.Forms.TextBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents 家計簿作成 As System.Windows.Forms.Button
 End Class

@@ -1,5 +1,6 @@
 Imports System.Data.SqlServerCe
 Imports System.IO
+Imports System.Text.RegularExpressions
 
 ''' <summary>
 ''' Creates one month's budget book: its DateTable row and a row of zeros in TotalTable,
@@ -59,8 +60,8 @@ Public Class frmHouseInsert
     '表示時
     Private Sub frmHouseInsert_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        年.Value = Date.Now.Year
-        月.Value = Date.Now.Month
+        年.Text = CStr(Date.Now.Year)
+        月.Text = CStr(Date.Now.Month)
 
     End Sub
 
@@ -75,7 +76,8 @@ Public Class frmHouseInsert
 
             ' The month key is the year followed by the month padded to two digits: 2026 and 3 give
             ' "202603". DateTable keeps the month without a leading zero, as 月 lists it.
-            Dim strKey As String = CStr(年.Value) & CStr(月.Value).PadLeft(2, "0"c)
+            Dim strMonth As String = CStr(CInt(月.Text))
+            Dim strKey As String = 年.Text & strMonth.PadLeft(2, "0"c)
 
             Dim cn As New SqlCeConnection
             cn.ConnectionString = "Data Source=" & Path.GetFullPath("./Database1.sdf") & ";"
@@ -95,8 +97,8 @@ Public Class frmHouseInsert
 
             Command = New SqlCeCommand("INSERT INTO DateTable(Line1,Line2,Line3) VALUES(@Line1,@Line2,@Line3)", cn)
             Command.Parameters.AddWithValue("@Line1", strKey)
-            Command.Parameters.AddWithValue("@Line2", CStr(年.Value))
-            Command.Parameters.AddWithValue("@Line3", CStr(月.Value))
+            Command.Parameters.AddWithValue("@Line2", 年.Text)
+            Command.Parameters.AddWithValue("@Line3", strMonth)
             Command.ExecuteNonQuery()
 
             Command = New SqlCeCommand("INSERT INTO TotalTable VALUES(@Line1,@Zero,@Zero,@Zero,@Zero)", cn)
@@ -131,6 +133,18 @@ Public Class frmHouseInsert
         If blnSuccess Then
             MsgBox("家計簿作成が完了しました。", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "メッセージ")
         End If
+
+    End Sub
+
+    Private Sub 年_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles 年.TextChanged, 月.TextChanged
+
+        If Regex.IsMatch(DirectCast(sender, TextBox).Text, "[^0-9]+") Then
+            DirectCast(sender, TextBox).Text = ""
+            MsgBox("数字以外の文字は入力できません。", MsgBoxStyle.Information, "メッセージ")
+        End If
+
+        ' The button is enabled only for a year of four digits and a month from 1 to 12.
+        家計簿作成.Enabled = 年.Text.Length = 4 AndAlso Val(月.Text) >= 1 AndAlso Val(月.Text) <= 12
 
     End Sub
 

@@ -95,6 +95,7 @@ Public Class frmIncome
         ' This form is exposed through frmIncomeX before the modal dialog opens.
         frmIncomeX = Me
         f.ShowDialog()
+        f.Dispose()
 
     End Sub
 
@@ -103,6 +104,7 @@ Public Class frmIncome
         Dim f As New frmIncomeUpdate
         frmIncomeX = Me
         f.ShowDialog()
+        f.Dispose()
 
     End Sub
 

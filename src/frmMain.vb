@@ -116,6 +116,7 @@ Public Class frmMain
 
         ' インスタンス化してフォームを開く
         u.ShowDialog()
+        u.Dispose()
 
     End Sub
 
@@ -129,6 +130,7 @@ Public Class frmMain
 
         ' インスタンス化してフォームを開く
         u.ShowDialog()
+        u.Dispose()
 
     End Sub
 
@@ -146,6 +148,7 @@ Public Class frmMain
 
         ' インスタンス化してフォームを開く
         u.ShowDialog()
+        u.Dispose()
 
     End Sub
 
@@ -159,6 +162,7 @@ Public Class frmMain
 
         ' インスタンス化してフォームを開く
         u.ShowDialog()
+        u.Dispose()
 
     End Sub
 
@@ -172,6 +176,7 @@ Public Class frmMain
 
         ' インスタンス化してフォームを開く
         u.ShowDialog()
+        u.Dispose()
 
     End Sub
 
@@ -185,6 +190,7 @@ Public Class frmMain
 
         ' インスタンス化してフォームを開く
         u.ShowDialog()
+        u.Dispose()
 
     End Sub
 
@@ -198,6 +204,7 @@ Public Class frmMain
 
         ' インスタンス化してフォームを開く
         u.ShowDialog()
+        u.Dispose()
 
     End Sub
 
