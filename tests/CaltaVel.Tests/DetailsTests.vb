@@ -72,6 +72,14 @@ Public Class DetailsTests
     End Sub
 
     <Test>
+    Public Sub AFailedLoadIsLoggedAndShown()
+        Exec("DROP TABLE ExpenditureDetails3Table")
+        Drive(Sub() Main.支出明細.PerformClick(), Answer(), WithForm(Of frmExpenditureDetails)(Sub(f) f.Close()))
+        StringAssert.Contains("[支出明細1]", IO.File.ReadAllText("logu.txt"))
+        StringAssert.Contains("ExpenditureDetails3Table", Messages(0))
+    End Sub
+
+    <Test>
     Public Sub ALetterInTheQuantityIsRefused()
         Dim state As String = Nothing
         Drive(Sub() Main.支出明細.PerformClick(),
