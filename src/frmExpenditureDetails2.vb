@@ -431,6 +431,8 @@ Public Class frmExpenditureDetails2
             objCon.Close()
 
             支出明細テーブル.Items.Clear()
+            支出明細変更.Enabled = False
+            支出明細削除.Enabled = False
 
             ' The same connection object is reopened with the same path after the Close above.
             objCon.ConnectionString = "Data Source=" & path & ";"

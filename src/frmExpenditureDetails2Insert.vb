@@ -30,6 +30,8 @@ Public Class frmExpenditureDetails2Insert
                 ' The parent list is emptied before any query runs, so a failure partway leaves
                 ' only the categories read so far.
                 frmExpenditureDetails2X.支出明細テーブル.Items.Clear()
+                frmExpenditureDetails2X.支出明細変更.Enabled = False
+                frmExpenditureDetails2X.支出明細削除.Enabled = False
 
                 objConnection = New System.Data.SqlServerCe.SqlCeConnection()
 

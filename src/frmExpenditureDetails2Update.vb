@@ -32,6 +32,8 @@ Public Class frmExpenditureDetails2Update
 
                 'すべての支出情報Itemsをクリア
                 frmExpenditureDetails2X.支出明細テーブル.Items.Clear()
+                frmExpenditureDetails2X.支出明細変更.Enabled = False
+                frmExpenditureDetails2X.支出明細削除.Enabled = False
 
                 'データベースに接続
                 Dim connection As New SqlCeConnection

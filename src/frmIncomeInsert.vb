@@ -16,6 +16,8 @@ Public Class frmIncomeInsert
             Try
                 'ListView更新
                 frmIncomeX.収入テーブル.Items.Clear()
+                frmIncomeX.収入変更.Enabled = False
+                frmIncomeX.収入削除.Enabled = False
 
                 Dim sqlCon As New SqlCeConnection
                 ' GetFullPath resolves against the process's current directory, so the database

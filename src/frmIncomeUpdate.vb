@@ -17,6 +17,8 @@ Public Class frmIncomeUpdate
             Try
                 'ListView更新
                 frmIncomeX.収入テーブル.Items.Clear()
+                frmIncomeX.収入変更.Enabled = False
+                frmIncomeX.収入削除.Enabled = False
 
                 Dim sqlCon As New SqlCeConnection
                 sqlCon.ConnectionString = "Data Source=" & Path.GetFullPath("./Database1.sdf") & ";"

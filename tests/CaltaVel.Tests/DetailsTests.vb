@@ -36,10 +36,14 @@ Public Class DetailsTests
     Public Sub AddingChangingAndDeletingLinesUpdatesTheDayAndTheTotals()
         Dim lists As New List(Of List(Of String))
         Dim dayRow As String = Nothing
-        Dim keep = Function() WithForm(Of frmExpenditureDetails2)(Sub(f) lists.Add(Cells(f.支出明細テーブル).Select(Function(r) r.Substring(0, r.LastIndexOf(","))).ToList()))
+        Dim buttons As New List(Of String)
+        Dim keep = Function() WithForm(Of frmExpenditureDetails2)(Sub(f)
+                                                                      lists.Add(Cells(f.支出明細テーブル).Select(Function(r) r.Substring(0, r.LastIndexOf(","))).ToList())
+                                                                      buttons.Add(f.支出明細変更.Enabled & "|" & f.支出明細削除.Enabled)
+                                                                  End Sub)
         Drive(Sub() Main.支出明細.PerformClick(),
               Pick(Of frmExpenditureDetails)(Function(f) f.支出明細テーブル, "5", Function(f) f.日別明細),
-              WithForm(Of frmExpenditureDetails2)(Sub(f) f.支出明細登録.PerformClick()),
+              Pick(Of frmExpenditureDetails2)(Function(f) f.支出明細テーブル, "食費", Function(f) f.支出明細登録),
               WithForm(Of frmExpenditureDetails2Insert)(Sub(f)
                                                             f.ComboBox1.SelectedItem = "外食費"
                                                             f.内容.Text = "ランチ"
@@ -65,6 +69,7 @@ Public Class DetailsTests
         Assert.AreEqual({"食費,パン,2,150", "外食費,ランチ,2,800", "ペット,餌,1,500"}, lists(0))
         Assert.AreEqual({"食費,パン,2,150", "外食費,ランチ,3,800", "ペット,餌,1,500"}, lists(1))
         Assert.AreEqual({"外食費,ランチ,3,800", "ペット,餌,1,500"}, lists(2))
+        Assert.AreEqual({"False|False", "False|False", "False|False"}, buttons)
         Assert.AreEqual("5,0,2400,0,0,0,0,500,0", dayRow)
         CollectionAssert.AreEqual({"202603,70,2400,0,0,0,0,500,0"}, Rows("SELECT * FROM ExpenditureTable WHERE Line1='202603'"))
         CollectionAssert.AreEqual({"202603,200000,2970,1000,196030"}, Rows("SELECT * FROM TotalTable WHERE Line1='202603'"))

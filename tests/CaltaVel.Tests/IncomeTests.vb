@@ -44,10 +44,13 @@ Public Class IncomeTests
                                                                                            f.金額.Text = amount
                                                                                            f.収入登録.PerformClick()
                                                                                        End Sub)
-        Dim list = OnIncome(WithForm(Of frmIncome)(Sub(f) f.収入登録.PerformClick()),
+        Dim buttons As String = Nothing
+        Dim list = OnIncome(SelectRow(0, Function(f) f.収入登録),
                             add("副業", "500"), Answer(), add("利息", "20"), Answer(),
-                            WithForm(Of frmIncomeInsert)(Sub(f) f.Close()))
+                            WithForm(Of frmIncomeInsert)(Sub(f) f.Close()),
+                            WithForm(Of frmIncome)(Sub(f) buttons = f.収入変更.Enabled & "|" & f.収入削除.Enabled))
         Assert.AreEqual({"収入登録が完了しました。", "収入登録が完了しました。"}, Messages)
+        Assert.AreEqual("False|False", buttons)
         CollectionAssert.AreEqual({"給料,1000,1", "副業,500,3", "利息,20,4"}, list)
         CollectionAssert.AreEqual({"202603,1520,200,300,1020"}, Rows("SELECT * FROM TotalTable WHERE Line1='202603'"))
         Assert.AreEqual({"収入：1520", "支出：500", "残高：1020"}, {Main.収入T.Text, Main.支出T.Text, Main.残高.Text})
@@ -55,13 +58,16 @@ Public Class IncomeTests
 
     <Test>
     Public Sub ChangingAnIncomeUpdatesTheListAndTheTotals()
+        Dim buttons As String = Nothing
         Dim list = OnIncome(SelectRow(0, Function(f) f.収入変更),
                             WithForm(Of frmIncomeUpdate)(Sub(f)
                                                              f.金額.Text = "2500"
                                                              f.収入変更.PerformClick()
                                                          End Sub),
-                            Answer(), WithForm(Of frmIncomeUpdate)(Sub(f) f.Close()))
+                            Answer(), WithForm(Of frmIncomeUpdate)(Sub(f) f.Close()),
+                            WithForm(Of frmIncome)(Sub(f) buttons = f.収入変更.Enabled & "|" & f.収入削除.Enabled))
         Assert.AreEqual("収入変更が完了しました。", Messages(0))
+        Assert.AreEqual("False|False", buttons)
         CollectionAssert.AreEqual({"給料,2500,1"}, list)
         CollectionAssert.AreEqual({"202603,2500,200,300,2000"}, Rows("SELECT * FROM TotalTable WHERE Line1='202603'"))
         Assert.AreEqual({"収入：2500", "残高：2000"}, {Main.収入T.Text, Main.残高.Text})
