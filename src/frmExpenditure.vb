@@ -45,6 +45,7 @@ Public Class frmExpenditure
             dtcon.Dispose()
 
         Catch Ex As Exception
+            If dtcon IsNot Nothing Then dtcon.Dispose()
             If File.Exists(Path.GetFullPath("./logu.txt")) Then
                 TextFile = File.AppendText(Path.GetFullPath("./logu.txt"))
                 TextFile.WriteLine(Date.Now.ToString + "[支出1]")

@@ -14,6 +14,7 @@ Public Class frmExpenditureDetails
 
             Cursor.Current = Cursors.WaitCursor
 
+            Dim cn As New SqlCeConnection
             Try
                 ' Sub-items 1 to 8 of the day rows hold the categories in the order of
                 ' ExpenditureDetails1Table to ExpenditureDetails8Table and of ExpenditureTable's
@@ -29,7 +30,6 @@ Public Class frmExpenditureDetails
                     Next
                 Next
 
-                Dim cn As New SqlCeConnection
                 cn.ConnectionString = "Data Source=" & Path.GetFullPath("./Database1.sdf") & ";"
                 cn.Open()
 
@@ -70,6 +70,7 @@ Public Class frmExpenditureDetails
                 frmMainX.残高.Text = "残高：" & intBalance
 
             Catch ex As Exception
+                cn.Dispose()
                 WriteLog("[支出明細2]", ex)
             End Try
 
@@ -87,6 +88,7 @@ Public Class frmExpenditureDetails
 
         Me.Text = "支出明細「" & frmMainX.年.Text.Trim & "年" & frmMainX.月.Text.Trim & "月」"
 
+        Dim cn As New SqlCeConnection
         Try
             strHouseDate = frmMainX.年.Text.Trim & frmMainX.月.Text.PadLeft(2, "0"c)
 
@@ -94,7 +96,6 @@ Public Class frmExpenditureDetails
             Dim intDays As Integer = Date.DaysInMonth(CInt(frmMainX.年.Text.Trim), CInt(frmMainX.月.Text.Trim))
             Dim intSum(intDays, 8) As Integer
 
-            Dim cn As New SqlCeConnection
             cn.ConnectionString = "Data Source=" & Path.GetFullPath("./Database1.sdf") & ";"
             cn.Open()
 
@@ -121,6 +122,7 @@ Public Class frmExpenditureDetails
             Next
 
         Catch ex As Exception
+            cn.Dispose()
             WriteLog("[支出明細1]", ex)
         End Try
 

@@ -111,9 +111,9 @@ Public Class frmExpenditureDetails2
         ' sits outside the Try, so with no selection the exception leaves Load.
         Me.Text = "支出明細「" & frmMainX.年.Text.Trim() & "年" & frmMainX.月.Text.Trim() & "月" & frmExpenditureDetailsX.支出明細テーブル.SelectedItems(0).Text.PadLeft(2, "0"c) & "日」"
 
+        Dim objCon As SqlCeConnection
         Try
             Dim objCmm As SqlCeCommand
-            Dim objCon As SqlCeConnection
             Dim objDr As SqlCeDataReader
             Dim path As String
             Dim objLSIFood As ListViewItem
@@ -289,10 +289,11 @@ Public Class frmExpenditureDetails2
                 支出明細テーブル.Items.Add(objLSIOther)
 
             Loop
-            ' The connection is closed only on the success path.
+            ' The Catch below disposes the connection after a failure.
             objCon.Close()
             objCon.Dispose()
         Catch ex As Exception
+            If objCon IsNot Nothing Then objCon.Dispose()
             ' Errors go to logu.txt with a timestamp and the tag [支出明細2_1], which marks where the
             ' error came from. A missing file is created empty and then appended to. Rows already
             ' added before the error stay in the list.
@@ -368,6 +369,7 @@ Public Class frmExpenditureDetails2
         Dim objLSIAmusement As ListViewItem
         Dim objLSIPet As ListViewItem
         Dim objLSIOther As ListViewItem
+        Dim blnDeleted As Boolean = False
 
         Cursor.Current = Cursors.WaitCursor
 
@@ -587,7 +589,9 @@ Public Class frmExpenditureDetails2
             ' This flag is set only when the delete and the reload both finish without an
             ' exception.
             intEditingCheck = 1
+            blnDeleted = True
         Catch ex As Exception
+            If objCon IsNot Nothing Then objCon.Dispose()
             ' Same logging as in Load, with the tag [支出明細2_2] so entries from this handler can be
             ' told apart.
             If File.Exists(GetFullPath("./logu.txt")) Then
@@ -608,7 +612,9 @@ Public Class frmExpenditureDetails2
 
         Cursor.Current = Cursors.Default
 
-        MsgBox("支出明細削除が完了しました。", MsgBoxStyle.OkOnly, "メッセージ")
+        If blnDeleted Then
+            MsgBox("支出明細削除が完了しました。", MsgBoxStyle.OkOnly, "メッセージ")
+        End If
 
     End Sub
 

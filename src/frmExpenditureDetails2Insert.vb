@@ -17,11 +17,11 @@ Public Class frmExpenditureDetails2Insert
 
             Cursor.Current = Cursors.WaitCursor
 
+            Dim objConnection As System.Data.SqlServerCe.SqlCeConnection
             Try
 
 
                 Dim objCommand As System.Data.SqlServerCe.SqlCeCommand
-                Dim objConnection As System.Data.SqlServerCe.SqlCeConnection
                 Dim objDataReader As System.Data.SqlServerCe.SqlCeDataReader
 
                 Dim strConnectionName As String
@@ -224,6 +224,8 @@ Public Class frmExpenditureDetails2Insert
 
             Catch ex As Exception
 
+                If objConnection IsNot Nothing Then objConnection.Dispose()
+
                 ' The tag [支出明細登録1] marks a reload failure in logu.txt. The insert handler writes
                 ' [支出明細登録2].
                 If IO.File.Exists(System.IO.Path.GetFullPath("./logu.txt")) Then
@@ -272,10 +274,10 @@ Public Class frmExpenditureDetails2Insert
 
         Dim blnInserted As Boolean = False
 
+        Dim objConnection As System.Data.SqlServerCe.SqlCeConnection
         Try
 
             Dim objCommand As System.Data.SqlServerCe.SqlCeCommand
-            Dim objConnection As System.Data.SqlServerCe.SqlCeConnection
 
             Dim strConnectionName As String
 
@@ -375,6 +377,8 @@ Public Class frmExpenditureDetails2Insert
 
         Catch ex As Exception
 
+            If objConnection IsNot Nothing Then objConnection.Dispose()
+
             If IO.File.Exists(System.IO.Path.GetFullPath("./logu.txt")) Then
                 TextFile = IO.File.AppendText(System.IO.Path.GetFullPath("./logu.txt"))
                 TextFile.WriteLine(Date.Now.ToString & "[支出明細登録2]")
@@ -444,10 +448,10 @@ Public Class frmExpenditureDetails2Insert
 
     Private Sub 個数_TextChanged(sender As Object, e As EventArgs) Handles 個数.TextChanged
 
-        ' The pattern matches any run of characters other than ASCII digits and '+', so "12a" or a
-        ' full-width "１" clears the whole field, while "1+2" passes. Clearing raises TextChanged
-        ' again, which then finds no match and disables the button.
-        If System.Text.RegularExpressions.Regex.IsMatch(個数.Text, "[^0-9+]+") Then
+        ' The pattern matches any run of characters other than ASCII digits, so "12a", "1+2" or a
+        ' full-width "１" clears the whole field. Clearing raises TextChanged again, which then
+        ' finds no match and disables the button.
+        If System.Text.RegularExpressions.Regex.IsMatch(個数.Text, "[^0-9]+") Then
             個数.Text = ""
             Dim intX As Integer = MsgBox("数字以外の文字は入力できません。", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "メッセージ")
         End If
@@ -462,7 +466,7 @@ Public Class frmExpenditureDetails2Insert
 
     Private Sub 金額_TextChanged(sender As Object, e As EventArgs) Handles 金額.TextChanged
 
-        If System.Text.RegularExpressions.Regex.IsMatch(金額.Text, "[^0-9+]+") Then
+        If System.Text.RegularExpressions.Regex.IsMatch(金額.Text, "[^0-9]+") Then
             金額.Text = ""
             Dim intX As Integer = MsgBox("数字以外の文字は入力できません。", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "メッセージ")
         End If

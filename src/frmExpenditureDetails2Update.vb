@@ -26,6 +26,7 @@ Public Class frmExpenditureDetails2Update
 
             Cursor.Current = Cursors.WaitCursor
 
+            Dim connection As New SqlCeConnection
             ' The list is cleared before the first query, so if any query throws it keeps only the
             ' rows read so far.
             Try
@@ -36,7 +37,6 @@ Public Class frmExpenditureDetails2Update
                 frmExpenditureDetails2X.支出明細削除.Enabled = False
 
                 'データベースに接続
-                Dim connection As New SqlCeConnection
                 ' GetFullPath resolves against the process's current directory, not the
                 ' executable's folder, so the database and logu.txt are found only when the
                 ' working directory holds them.
@@ -241,6 +241,7 @@ Public Class frmExpenditureDetails2Update
                 connection.Dispose()
 
             Catch ed As Exception
+                connection.Dispose()
                 ' The tag [支出明細変更1] marks a reload failure; [支出明細変更2] in the click handler marks
                 ' an update failure. Each entry is a timestamp line followed by the message, and
                 ' the file is created if missing.
@@ -294,9 +295,10 @@ Public Class frmExpenditureDetails2Update
 
         Cursor.Current = Cursors.WaitCursor
 
+        Dim blnUpdated As Boolean = False
+        Dim connection As New SqlCeConnection()
         Try
 
-            Dim connection As New SqlCeConnection()
             Dim dataBasePath As String = Path.GetFullPath("./Database1.sdf")
 
             connection.ConnectionString = "Data Source=" & dataBasePath & ";"
@@ -409,8 +411,10 @@ Public Class frmExpenditureDetails2Update
 
             '変更をしたよチェック
             intEditingCheck = 1
+            blnUpdated = True
 
         Catch ed As Exception
+            connection.Dispose()
 
             If System.IO.File.Exists(System.IO.Path.GetFullPath("./logu.txt")) = True Then
                 TextFile = System.IO.File.AppendText(System.IO.Path.GetFullPath("./logu.txt"))
@@ -431,7 +435,9 @@ Public Class frmExpenditureDetails2Update
 
         Cursor.Current = Cursors.Default
 
-        MsgBox("支出明細変更が完了しました。", MsgBoxStyle.OkOnly, "メッセージ")
+        If blnUpdated Then
+            MsgBox("支出明細変更が完了しました。", MsgBoxStyle.OkOnly, "メッセージ")
+        End If
 
     End Sub
 

@@ -31,8 +31,8 @@ Public Class frmFixExpenditure
         Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         ' The title shows the year and month being edited, taken from the main screen.
         Me.Text = "固定支出「" & frmMainX.年.Text.Trim & "年" & frmMainX.月.Text.Trim & "月」"
+        Dim SqlConnection As New SqlCeConnection
         Try
-            Dim SqlConnection As New SqlCeConnection
             Dim SqlCommand As SqlCeCommand
             Dim SqlDR As SqlCeDataReader
             Dim SqlConnectionStr As String
@@ -65,6 +65,7 @@ Public Class frmFixExpenditure
             SqlConnection.Close()
             SqlConnection.Dispose()
         Catch ex As Exception
+            SqlConnection.Dispose()
             ' Load failures are tagged [固定支出1] and save failures [固定支出2], so the log shows which
             ' step failed.
             If File.Exists(Path.GetFullPath("./logu.txt")) Then
@@ -89,8 +90,9 @@ Public Class frmFixExpenditure
 
     Private Sub 固定支出変更_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 固定支出変更.Click
         Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
+        Dim blnSuccess As Boolean = False
+        Dim SqlConnection As New SqlCeConnection
         Try
-            Dim SqlConnection As New SqlCeConnection
             Dim SqlCommand As SqlCeCommand
             Dim SqlDR As SqlCeDataReader
             Dim SqlConnectionStr As String
@@ -150,7 +152,9 @@ Public Class frmFixExpenditure
             ' The flag is set only after both updates succeed. FormClosed uses it to decide
             ' whether to push the new totals to the main screen.
             intUpdateCheck = 1
+            blnSuccess = True
         Catch ex As Exception
+            SqlConnection.Dispose()
             If File.Exists(Path.GetFullPath("./logu.txt")) Then
                 TextFile = File.AppendText(Path.GetFullPath("./logu.txt"))
                 TextFile.WriteLine(DateTime.Now.ToString() & "[固定支出2]")
@@ -167,7 +171,9 @@ Public Class frmFixExpenditure
             MsgBox(ex.Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, "メッセージ")
         End Try
         Cursor.Current = System.Windows.Forms.Cursors.Default
-        MsgBox("固定支出変更が完了しました。", MsgBoxStyle.OkOnly, "メッセージ")
+        If blnSuccess Then
+            MsgBox("固定支出変更が完了しました。", MsgBoxStyle.OkOnly, "メッセージ")
+        End If
     End Sub
 
 #Region "KeyPress"
@@ -245,10 +251,9 @@ Public Class frmFixExpenditure
 #End Region
 
     Private Sub 家賃_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles 家賃.TextChanged
-        ' The class rejects anything that is not a digit, but it also lets '+' through. Clearing
-        ' the text raises TextChanged again for this box, and that second pass disables the
-        ' button.
-        If Regex.IsMatch(家賃.Text, "[^0-9+]+") Then
+        ' The class rejects anything that is not a digit. Clearing the text raises TextChanged
+        ' again for this box, and that second pass disables the button.
+        If Regex.IsMatch(家賃.Text, "[^0-9]+") Then
             家賃.Text = ""
             MsgBox("数字以外の文字は入力できません。", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "メッセージ")
         End If
@@ -270,7 +275,7 @@ Public Class frmFixExpenditure
     End Sub
 
     Private Sub 水道_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles 水道.TextChanged
-        If Regex.IsMatch(水道.Text, "[^0-9+]+") Then
+        If Regex.IsMatch(水道.Text, "[^0-9]+") Then
             水道.Text = ""
             MsgBox("数字以外の文字は入力できません。", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "メッセージ")
         End If
@@ -290,7 +295,7 @@ Public Class frmFixExpenditure
     End Sub
 
     Private Sub 電気_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles 電気.TextChanged
-        If Regex.IsMatch(電気.Text, "[^0-9+]+") Then
+        If Regex.IsMatch(電気.Text, "[^0-9]+") Then
             電気.Text = ""
             MsgBox("数字以外の文字は入力できません。", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "メッセージ")
         End If
@@ -310,7 +315,7 @@ Public Class frmFixExpenditure
     End Sub
 
     Private Sub ガス_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ガス.TextChanged
-        If Regex.IsMatch(ガス.Text, "[^0-9+]+") Then
+        If Regex.IsMatch(ガス.Text, "[^0-9]+") Then
             ガス.Text = ""
             MsgBox("数字以外の文字は入力できません。", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "メッセージ")
         End If
@@ -330,7 +335,7 @@ Public Class frmFixExpenditure
     End Sub
 
     Private Sub NHK_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NHK.TextChanged
-        If Regex.IsMatch(NHK.Text, "[^0-9+]+") Then
+        If Regex.IsMatch(NHK.Text, "[^0-9]+") Then
             NHK.Text = ""
             MsgBox("数字以外の文字は入力できません。", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "メッセージ")
         End If
@@ -350,7 +355,7 @@ Public Class frmFixExpenditure
     End Sub
 
     Private Sub 電話_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles 電話.TextChanged
-        If Regex.IsMatch(電話.Text, "[^0-9+]+") Then
+        If Regex.IsMatch(電話.Text, "[^0-9]+") Then
             電話.Text = ""
             MsgBox("数字以外の文字は入力できません。", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "メッセージ")
         End If
@@ -370,7 +375,7 @@ Public Class frmFixExpenditure
     End Sub
 
     Private Sub 新聞_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles 新聞.TextChanged
-        If Regex.IsMatch(新聞.Text, "[^0-9+]+") Then
+        If Regex.IsMatch(新聞.Text, "[^0-9]+") Then
             新聞.Text = ""
             MsgBox("数字以外の文字は入力できません。", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "メッセージ")
         End If
@@ -390,7 +395,7 @@ Public Class frmFixExpenditure
     End Sub
 
     Private Sub 携帯電話_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles 携帯電話.TextChanged
-        If Regex.IsMatch(携帯電話.Text, "[^0-9+]+") Then
+        If Regex.IsMatch(携帯電話.Text, "[^0-9]+") Then
             携帯電話.Text = ""
             MsgBox("数字以外の文字は入力できません。", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "メッセージ")
         End If
@@ -410,7 +415,7 @@ Public Class frmFixExpenditure
     End Sub
 
     Private Sub インターネット_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles インターネット.TextChanged
-        If Regex.IsMatch(インターネット.Text, "[^0-9+]+") Then
+        If Regex.IsMatch(インターネット.Text, "[^0-9]+") Then
             インターネット.Text = ""
             MsgBox("数字以外の文字は入力できません。", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "メッセージ")
         End If
@@ -430,7 +435,7 @@ Public Class frmFixExpenditure
     End Sub
 
     Private Sub スカパーe2_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles スカパーe2.TextChanged
-        If Regex.IsMatch(スカパーe2.Text, "[^0-9+]+") Then
+        If Regex.IsMatch(スカパーe2.Text, "[^0-9]+") Then
             スカパーe2.Text = ""
             MsgBox("数字以外の文字は入力できません。", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "メッセージ")
         End If

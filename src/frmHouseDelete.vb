@@ -93,6 +93,8 @@ Public Class frmHouseDelete
 
             Catch expl As Exception
 
+                If MyConnection IsNot Nothing Then MyConnection.Dispose()
+
                 If File.Exists(Path.GetFullPath("./logu.txt")) Then
 
                     TextFile = File.AppendText(Path.GetFullPath("./logu.txt"))
@@ -178,6 +180,8 @@ Public Class frmHouseDelete
 
         Catch expl As Exception
 
+            If MyConnection IsNot Nothing Then MyConnection.Dispose()
+
             If File.Exists(Path.GetFullPath("./logu.txt")) Then
 
                 TextFile = File.AppendText(Path.GetFullPath("./logu.txt"))
@@ -216,6 +220,7 @@ Public Class frmHouseDelete
         Dim MyCommand As SqlCeCommand
         Dim myReader As SqlCeDataReader
         Dim r As ListViewItem
+        Dim blnSuccess As Boolean = False
 
         Cursor.Current = Cursors.WaitCursor
 
@@ -411,8 +416,11 @@ Public Class frmHouseDelete
             ' This is set only after every delete and the reload have succeeded. FormClosed
             ' refreshes the main window only when it is 1.
             intDeleteCheck = 1
+            blnSuccess = True
 
         Catch expl As Exception
+
+            If MyConnection IsNot Nothing Then MyConnection.Dispose()
 
             If File.Exists(Path.GetFullPath("./logu.txt")) Then
 
@@ -439,7 +447,9 @@ Public Class frmHouseDelete
 
         Cursor.Current = Cursors.Default
 
-        MsgBox("家計簿の削除が完了しました。", MsgBoxStyle.Information + MsgBoxStyle.OkOnly + MsgBoxStyle.DefaultButton1, "メッセージ")
+        If blnSuccess Then
+            MsgBox("家計簿の削除が完了しました。", MsgBoxStyle.Information + MsgBoxStyle.OkOnly + MsgBoxStyle.DefaultButton1, "メッセージ")
+        End If
 
     End Sub
 

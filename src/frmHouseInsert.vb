@@ -17,12 +17,12 @@ Public Class frmHouseInsert
 
             Cursor.Current = Cursors.WaitCursor
 
+            Dim cn As New SqlCeConnection
             Try
 
                 frmMainX.年.Items.Clear()
                 frmMainX.月.Items.Clear()
 
-                Dim cn As New SqlCeConnection
                 cn.ConnectionString = "Data Source=" & Path.GetFullPath("./Database1.sdf") & ";"
                 cn.Open()
 
@@ -47,6 +47,7 @@ Public Class frmHouseInsert
 
             Catch ex As Exception
 
+                cn.Dispose()
                 WriteLog("[家計簿作成1]", ex)
 
             End Try
@@ -72,6 +73,7 @@ Public Class frmHouseInsert
 
         Cursor.Current = Cursors.WaitCursor
 
+        Dim cn As New SqlCeConnection
         Try
 
             ' The month key is the year followed by the month padded to two digits: 2026 and 3 give
@@ -79,7 +81,6 @@ Public Class frmHouseInsert
             Dim strMonth As String = CStr(CInt(月.Text))
             Dim strKey As String = 年.Text & strMonth.PadLeft(2, "0"c)
 
-            Dim cn As New SqlCeConnection
             cn.ConnectionString = "Data Source=" & Path.GetFullPath("./Database1.sdf") & ";"
             cn.Open()
 
@@ -124,6 +125,7 @@ Public Class frmHouseInsert
 
         Catch ex As Exception
 
+            cn.Dispose()
             WriteLog("[家計簿作成2]", ex)
 
         End Try

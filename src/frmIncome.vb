@@ -23,9 +23,9 @@ Public Class frmIncome
         '形式のタイトルをセットす
         Me.Text = "収入「" & frmMainX.年.Text.Trim & "年" & frmMainX.月.Text.Trim & "月」"
 
+        Dim cn As New SqlCeConnection
         Try
             'データーベースに接続-開く
-            Dim cn As New SqlCeConnection
             ' The path resolves against the current working directory.
             Dim mdb As String = System.IO.Path.GetFullPath("./Database1.sdf")
             cn.ConnectionString = "Data Source=" + mdb + ";"
@@ -62,6 +62,8 @@ Public Class frmIncome
             strHouseDate = frmMainX.年.Text.Trim & frmMainX.月.Text.PadLeft(2, "0")
 
         Catch ex As Exception
+
+            cn.Dispose()
 
             ' If the log file is missing, it is created and then appended to. The tag [収入1] marks
             ' load errors and [収入2] marks delete errors.
@@ -112,6 +114,8 @@ Public Class frmIncome
 
         Cursor.Current = Cursors.WaitCursor
 
+        Dim blnSuccess As Boolean = False
+        Dim cn As New SqlCeConnection
         Try
 
             Dim ans As String = Nothing
@@ -128,7 +132,6 @@ Public Class frmIncome
             '削除
 
             'データーベースに接続-開く
-            Dim cn As New SqlCeConnection
             Dim mdb As String = System.IO.Path.GetFullPath("./Database1.sdf")
             cn.ConnectionString = "Data Source=" + mdb + ";"
             cn.Open()
@@ -197,9 +200,11 @@ Public Class frmIncome
 
             収入変更.Enabled = False
             収入削除.Enabled = False
+            blnSuccess = True
 
         Catch ex As Exception
 
+            cn.Dispose()
 
             If File.Exists(System.IO.Path.GetFullPath("./logu.txt")) Then
                 TextFile = File.AppendText(System.IO.Path.GetFullPath("./logu.txt"))
@@ -222,7 +227,9 @@ Public Class frmIncome
 
         Cursor.Current = Cursors.Default
 
-        MsgBox("収入削除が完了しました。", MsgBoxStyle.OkOnly, "メッセージ")
+        If blnSuccess Then
+            MsgBox("収入削除が完了しました。", MsgBoxStyle.OkOnly, "メッセージ")
+        End If
 
     End Sub
 

@@ -13,13 +13,13 @@ Public Class frmIncomeInsert
         If intInsertCheck = 1 Then
             Cursor.Current = Cursors.WaitCursor
 
+            Dim sqlCon As New SqlCeConnection
             Try
                 'ListView更新
                 frmIncomeX.収入テーブル.Items.Clear()
                 frmIncomeX.収入変更.Enabled = False
                 frmIncomeX.収入削除.Enabled = False
 
-                Dim sqlCon As New SqlCeConnection
                 ' GetFullPath resolves against the process's current directory, so the database
                 ' and log follow that directory.
                 Dim strDatabasePath3 As String = Path.GetFullPath("./Database1.sdf")
@@ -70,6 +70,7 @@ Public Class frmIncomeInsert
                 sqlCon.Dispose()
 
             Catch ex As Exception
+                sqlCon.Dispose()
                 If File.Exists(Path.GetFullPath("./logu.txt")) Then
                     TextFile = File.AppendText(Path.GetFullPath("./logu.txt"))
                     TextFile.WriteLine(Date.Now.ToString & "[収入登録1]")
@@ -101,8 +102,8 @@ Public Class frmIncomeInsert
 
         Dim blnSuccess As Boolean = False
 
+        Dim sqlCon As New SqlCeConnection
         Try
-            Dim sqlCon As New SqlCeConnection
             Dim strDatabasePath3 As String = Path.GetFullPath("./Database1.sdf")
             sqlCon.ConnectionString = "Data Source=" & strDatabasePath3 & ";"
             sqlCon.Open()
@@ -124,6 +125,7 @@ Public Class frmIncomeInsert
             blnSuccess = True
 
         Catch ex As Exception
+            sqlCon.Dispose()
             If File.Exists(Path.GetFullPath("./logu.txt")) Then
                 TextFile = File.AppendText(Path.GetFullPath("./logu.txt"))
                 TextFile.WriteLine(Date.Now.ToString & "[収入登録2]")
@@ -174,7 +176,7 @@ Public Class frmIncomeInsert
 
         ' Runs before the enable check, so a cleared field also disables the button. Setting ""
         ' raises TextChanged again, but the empty string does not match, so there is no loop.
-        If Regex.IsMatch(金額.Text, "[^0-9+]+") Then
+        If Regex.IsMatch(金額.Text, "[^0-9]+") Then
             金額.Text = ""
             MsgBox("数字以外の文字は入力できません。", MsgBoxStyle.Information, "メッセージ")
         End If

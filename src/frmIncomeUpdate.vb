@@ -14,13 +14,13 @@ Public Class frmIncomeUpdate
         If intUpdateCheck = 1 Then
             Cursor.Current = Cursors.WaitCursor
 
+            Dim sqlCon As New SqlCeConnection
             Try
                 'ListView更新
                 frmIncomeX.収入テーブル.Items.Clear()
                 frmIncomeX.収入変更.Enabled = False
                 frmIncomeX.収入削除.Enabled = False
 
-                Dim sqlCon As New SqlCeConnection
                 sqlCon.ConnectionString = "Data Source=" & Path.GetFullPath("./Database1.sdf") & ";"
                 sqlCon.Open()
 
@@ -53,6 +53,7 @@ Public Class frmIncomeUpdate
                 sqlCon.Dispose()
 
             Catch ex As Exception
+                sqlCon.Dispose()
                 WriteLog("[収入変更1]", ex)
             End Try
 
@@ -73,8 +74,8 @@ Public Class frmIncomeUpdate
 
         Dim blnSuccess As Boolean = False
 
+        Dim sqlCon As New SqlCeConnection
         Try
-            Dim sqlCon As New SqlCeConnection
             sqlCon.ConnectionString = "Data Source=" & Path.GetFullPath("./Database1.sdf") & ";"
             sqlCon.Open()
 
@@ -92,6 +93,7 @@ Public Class frmIncomeUpdate
             blnSuccess = True
 
         Catch ex As Exception
+            sqlCon.Dispose()
             WriteLog("[収入変更2]", ex)
         End Try
 
@@ -111,7 +113,7 @@ Public Class frmIncomeUpdate
     Private Sub 内容_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles 内容.TextChanged, 金額.TextChanged
 
         ' Only digits are accepted in 金額; anything else clears it.
-        If Regex.IsMatch(金額.Text, "[^0-9+]+") Then
+        If Regex.IsMatch(金額.Text, "[^0-9]+") Then
             金額.Text = ""
             MsgBox("数字以外の文字は入力できません。", MsgBoxStyle.Information, "メッセージ")
         End If

@@ -17,9 +17,9 @@ Public Class frmMain
         Cursor.Current = Cursors.WaitCursor
 
         ' データベースを開く
+        Dim cnn As New SqlCeConnection()
         Try
 
-            Dim cnn As New SqlCeConnection()
             Dim cmd As SqlCeCommand
             Dim rdr As SqlCeDataReader
             ' The relative path resolves against the current working directory, which need not be
@@ -67,6 +67,8 @@ Public Class frmMain
             End If
 
         Catch ex As Exception
+
+            cnn.Dispose()
 
             ' 例外が発生した時に、例外を処理する
             If File.Exists(Path.GetFullPath("./logu.txt")) = True Then
@@ -216,11 +218,11 @@ Public Class frmMain
 
         Cursor.Current = Cursors.WaitCursor
 
+        Dim cnn As New SqlCeConnection()
         Try
 
             月.Items.Clear()
 
-            Dim cnn As New SqlCeConnection()
             Dim cmd As SqlCeCommand
             Dim rdr As SqlCeDataReader
             Dim db As String = Path.GetFullPath("./Database1.sdf")
@@ -254,6 +256,8 @@ Public Class frmMain
             残高.Text = "残高："
 
         Catch ex As Exception
+
+            cnn.Dispose()
 
             ' 例外が発生した時に、例外を処理する
             If File.Exists(Path.GetFullPath("./logu.txt")) = True Then
@@ -290,10 +294,10 @@ Public Class frmMain
 
         Cursor.Current = Cursors.WaitCursor
 
+        ' データベースを開く
+        Dim cnn As New SqlCeConnection()
         Try
 
-            ' データベースを開く
-            Dim cnn As New SqlCeConnection()
             Dim cmd As SqlCeCommand
             Dim rdr As SqlCeDataReader
             Dim db As String = Path.GetFullPath("./Database1.sdf")
@@ -309,10 +313,14 @@ Public Class frmMain
             cmd.Parameters.AddWithValue("@Line1", 年.Text.Trim & 月.Text.PadLeft(2, "0"c))
             rdr = cmd.ExecuteReader()
 
+            ' If no TotalTable row matches, these fields stay 0, so no figures of the month picked
+            ' before are shown.
+            intIncomeTotal = 0
+            intExpenditureTotal = 0
+            intBalance = 0
+
             Do While rdr.Read()
 
-                ' If no TotalTable row matches, these fields keep the figures of the month picked
-                ' before, and those figures are shown.
                 intIncomeTotal = Int(rdr.GetString(1))
                 ' Spending is columns 2 and 3 added together. The addition turns the text in
                 ' column 2 into a number, so "1200" and "300" give 1500. Text that is not a number
@@ -335,6 +343,8 @@ Public Class frmMain
             残高.Text = "残高：" & intBalance
 
         Catch ex As Exception
+
+            cnn.Dispose()
 
             ' 例外が発生した時に、例外を処理する
             If File.Exists(Path.GetFullPath("./logu.txt")) = True Then

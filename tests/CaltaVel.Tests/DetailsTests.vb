@@ -77,6 +77,24 @@ Public Class DetailsTests
     End Sub
 
     <Test>
+    Public Sub AFailedChangeOrDeleteIsNotReportedAsDone()
+        Drive(Sub() Main.支出明細.PerformClick(),
+              Pick(Of frmExpenditureDetails)(Function(f) f.支出明細テーブル, "5", Function(f) f.日別明細),
+              WithForm(Of frmExpenditureDetails2)(Sub(f) Exec("DROP TABLE ExpenditureDetails1Table")),
+              Pick(Of frmExpenditureDetails2)(Function(f) f.支出明細テーブル, "食費", Function(f) f.支出明細変更),
+              WithForm(Of frmExpenditureDetails2Update)(Sub(f) f.支出明細変更.PerformClick()),
+              Answer(), WithForm(Of frmExpenditureDetails2Update)(Sub(f) f.Close()),
+              Pick(Of frmExpenditureDetails2)(Function(f) f.支出明細テーブル, "食費", Function(f) f.支出明細削除),
+              Answer(DialogResult.Yes), Answer(),
+              WithForm(Of frmExpenditureDetails2)(Sub(f) f.Close()),
+              WithForm(Of frmExpenditureDetails)(Sub(f) f.Close()))
+        Assert.AreEqual(3, Messages.Count)
+        StringAssert.Contains("ExpenditureDetails1Table", Messages(0))
+        Assert.AreEqual("食費「パン」を削除してもよろしいですか？", Messages(1))
+        StringAssert.Contains("ExpenditureDetails1Table", Messages(2))
+    End Sub
+
+    <Test>
     Public Sub AFailedLoadIsLoggedAndShown()
         Exec("DROP TABLE ExpenditureDetails3Table")
         Drive(Sub() Main.支出明細.PerformClick(), Answer(), WithForm(Of frmExpenditureDetails)(Sub(f) f.Close()))

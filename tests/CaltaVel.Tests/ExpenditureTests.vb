@@ -52,6 +52,18 @@ Public Class ExpenditureTests
     End Sub
 
     <Test>
+    Public Sub AFailedSaveOfFixedExpensesIsNotReportedAsDone()
+        Exec("UPDATE TotalTable SET Line3='x' WHERE Line1='202603'")
+        Drive(Sub() Main.固定支出.PerformClick(),
+              WithForm(Of frmFixExpenditure)(Sub(f) f.固定支出変更.PerformClick()),
+              Answer(),
+              WithForm(Of frmFixExpenditure)(Sub(f) f.Close()))
+        Assert.AreEqual(1, Messages.Count)
+        StringAssert.Contains("""x""", Messages(0))
+        StringAssert.Contains("[固定支出2]", IO.File.ReadAllText("logu.txt"))
+    End Sub
+
+    <Test>
     Public Sub ALetterInAFixedExpenseIsRefused()
         Dim state As String = Nothing
         Drive(Sub() Main.固定支出.PerformClick(),
