@@ -30,9 +30,13 @@ Public Class frmHouseDelete
             Try
 
                 ' Both lists are emptied first, so years that were just deleted do not remain
-                ' selectable.
+                ' selectable. With no month picked, the entry buttons are disabled.
                 frmMainX.年.Items.Clear()
                 frmMainX.月.Items.Clear()
+                frmMainX.収入B.Enabled = False
+                frmMainX.支出B.Enabled = False
+                frmMainX.固定支出.Enabled = False
+                frmMainX.支出明細.Enabled = False
 
                 MyConnection = New SqlCeConnection()
 

@@ -22,6 +22,10 @@ Public Class frmHouseInsert
 
                 frmMainX.年.Items.Clear()
                 frmMainX.月.Items.Clear()
+                frmMainX.収入B.Enabled = False
+                frmMainX.支出B.Enabled = False
+                frmMainX.固定支出.Enabled = False
+                frmMainX.支出明細.Enabled = False
 
                 cn.ConnectionString = "Data Source=" & Path.GetFullPath("./Database1.sdf") & ";"
                 cn.Open()
