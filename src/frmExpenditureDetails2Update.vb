@@ -1,4 +1,4 @@
-Option Strict On
+﻿Option Strict On
 Imports System.Data.SqlServerCe
 Imports System.IO
 Imports System.Text.RegularExpressions
@@ -63,22 +63,22 @@ Public Class frmExpenditureDetails2Update
                 dataReader = command.ExecuteReader
 
                 '支出明細テーブル
-                Dim lsstbnbkmi1 As ListViewItem
+                Dim objLSIFood As ListViewItem
                 While dataReader.Read
 
-                    lsstbnbkmi1 = New ListViewItem()
+                    objLSIFood = New ListViewItem()
                     ' The fixed label per table must equal the matching ComboBox1 item, since the
                     ' edit screen picks the table back from it.
-                    lsstbnbkmi1.Text = "食費"
+                    objLSIFood.Text = "食費"
                     ' Ordinals 2 to 5 must line up with Line3 to Line6 as the UPDATE uses them:
                     ' description, quantity and amount as strings, then the Int64 row key kept as
                     ' text in SubItems(4).
-                    lsstbnbkmi1.SubItems().Add(dataReader.GetString(2))
-                    lsstbnbkmi1.SubItems().Add(dataReader.GetString(3))
-                    lsstbnbkmi1.SubItems().Add(dataReader.GetString(4))
-                    lsstbnbkmi1.SubItems.Add(dataReader.GetInt64(5).ToString)
+                    objLSIFood.SubItems().Add(dataReader.GetString(2))
+                    objLSIFood.SubItems().Add(dataReader.GetString(3))
+                    objLSIFood.SubItems().Add(dataReader.GetString(4))
+                    objLSIFood.SubItems.Add(dataReader.GetInt64(5).ToString)
                     '表にレコードを追加
-                    frmExpenditureDetails2X.支出明細テーブル.Items.Add(lsstbnbkmi1)
+                    frmExpenditureDetails2X.支出明細テーブル.Items.Add(objLSIFood)
                 End While
 
                 '家計簿支出明細Table硬帳用に選択
@@ -90,17 +90,17 @@ Public Class frmExpenditureDetails2Update
                 dataReader = command.ExecuteReader
 
                 '支出明細テーブル
-                Dim lsstbnbkmi2 As ListViewItem
+                Dim objLSIMealFood As ListViewItem
                 While dataReader.Read
 
-                    lsstbnbkmi2 = New ListViewItem()
-                    lsstbnbkmi2.Text = "外食費"
-                    lsstbnbkmi2.SubItems().Add(dataReader.GetString(2))
-                    lsstbnbkmi2.SubItems().Add(dataReader.GetString(3))
-                    lsstbnbkmi2.SubItems().Add(dataReader.GetString(4))
-                    lsstbnbkmi2.SubItems.Add(dataReader.GetInt64(5).ToString)
+                    objLSIMealFood = New ListViewItem()
+                    objLSIMealFood.Text = "外食費"
+                    objLSIMealFood.SubItems().Add(dataReader.GetString(2))
+                    objLSIMealFood.SubItems().Add(dataReader.GetString(3))
+                    objLSIMealFood.SubItems().Add(dataReader.GetString(4))
+                    objLSIMealFood.SubItems.Add(dataReader.GetInt64(5).ToString)
                     '表にレコードを追加
-                    frmExpenditureDetails2X.支出明細テーブル.Items.Add(lsstbnbkmi2)
+                    frmExpenditureDetails2X.支出明細テーブル.Items.Add(objLSIMealFood)
                 End While
 
                 '家計簿支出明細Table硬帳用に選択
@@ -112,17 +112,17 @@ Public Class frmExpenditureDetails2Update
                 dataReader = command.ExecuteReader
 
                 '支出明細テーブル
-                Dim lsstbnbkmi3 As ListViewItem
+                Dim objLSIHousing As ListViewItem
                 While dataReader.Read
 
-                    lsstbnbkmi3 = New ListViewItem()
-                    lsstbnbkmi3.Text = "住居"
-                    lsstbnbkmi3.SubItems().Add(dataReader.GetString(2))
-                    lsstbnbkmi3.SubItems().Add(dataReader.GetString(3))
-                    lsstbnbkmi3.SubItems().Add(dataReader.GetString(4))
-                    lsstbnbkmi3.SubItems.Add(dataReader.GetInt64(5).ToString)
+                    objLSIHousing = New ListViewItem()
+                    objLSIHousing.Text = "住居"
+                    objLSIHousing.SubItems().Add(dataReader.GetString(2))
+                    objLSIHousing.SubItems().Add(dataReader.GetString(3))
+                    objLSIHousing.SubItems().Add(dataReader.GetString(4))
+                    objLSIHousing.SubItems.Add(dataReader.GetInt64(5).ToString)
                     '表にレコードを追加
-                    frmExpenditureDetails2X.支出明細テーブル.Items.Add(lsstbnbkmi3)
+                    frmExpenditureDetails2X.支出明細テーブル.Items.Add(objLSIHousing)
                 End While
 
                 '家計簿支出明細Table硬帳用に選択
@@ -134,17 +134,17 @@ Public Class frmExpenditureDetails2Update
                 dataReader = command.ExecuteReader
 
                 '支出明細テーブル
-                Dim lsstbnbkmi4 As ListViewItem
+                Dim objLSIMedical As ListViewItem
                 While dataReader.Read
 
-                    lsstbnbkmi4 = New ListViewItem()
-                    lsstbnbkmi4.Text = "医療衛生"
-                    lsstbnbkmi4.SubItems().Add(dataReader.GetString(2))
-                    lsstbnbkmi4.SubItems().Add(dataReader.GetString(3))
-                    lsstbnbkmi4.SubItems().Add(dataReader.GetString(4))
-                    lsstbnbkmi4.SubItems.Add(dataReader.GetInt64(5).ToString)
+                    objLSIMedical = New ListViewItem()
+                    objLSIMedical.Text = "医療衛生"
+                    objLSIMedical.SubItems().Add(dataReader.GetString(2))
+                    objLSIMedical.SubItems().Add(dataReader.GetString(3))
+                    objLSIMedical.SubItems().Add(dataReader.GetString(4))
+                    objLSIMedical.SubItems.Add(dataReader.GetInt64(5).ToString)
                     '表にレコードを追加
-                    frmExpenditureDetails2X.支出明細テーブル.Items.Add(lsstbnbkmi4)
+                    frmExpenditureDetails2X.支出明細テーブル.Items.Add(objLSIMedical)
                 End While
 
                 '家計簿支出明細Table硬帳用に選択
@@ -156,17 +156,17 @@ Public Class frmExpenditureDetails2Update
                 dataReader = command.ExecuteReader
 
                 '支出明細テーブル
-                Dim lsstbnbkmi5 As ListViewItem
+                Dim objLSITraffic As ListViewItem
                 While dataReader.Read
 
-                    lsstbnbkmi5 = New ListViewItem()
-                    lsstbnbkmi5.Text = "交通通信"
-                    lsstbnbkmi5.SubItems().Add(dataReader.GetString(2))
-                    lsstbnbkmi5.SubItems().Add(dataReader.GetString(3))
-                    lsstbnbkmi5.SubItems().Add(dataReader.GetString(4))
-                    lsstbnbkmi5.SubItems.Add(dataReader.GetInt64(5).ToString)
+                    objLSITraffic = New ListViewItem()
+                    objLSITraffic.Text = "交通通信"
+                    objLSITraffic.SubItems().Add(dataReader.GetString(2))
+                    objLSITraffic.SubItems().Add(dataReader.GetString(3))
+                    objLSITraffic.SubItems().Add(dataReader.GetString(4))
+                    objLSITraffic.SubItems.Add(dataReader.GetInt64(5).ToString)
                     '表にレコードを追加
-                    frmExpenditureDetails2X.支出明細テーブル.Items.Add(lsstbnbkmi5)
+                    frmExpenditureDetails2X.支出明細テーブル.Items.Add(objLSITraffic)
                 End While
 
                 '家計簿支出明細Table硬帳用に選択
@@ -178,17 +178,17 @@ Public Class frmExpenditureDetails2Update
                 dataReader = command.ExecuteReader
 
                 '支出明細テーブル
-                Dim lsstbnbkmi6 As ListViewItem
+                Dim objLSIAmusement As ListViewItem
                 While dataReader.Read
 
-                    lsstbnbkmi6 = New ListViewItem()
-                    lsstbnbkmi6.Text = "教養娯楽"
-                    lsstbnbkmi6.SubItems().Add(dataReader.GetString(2))
-                    lsstbnbkmi6.SubItems().Add(dataReader.GetString(3))
-                    lsstbnbkmi6.SubItems().Add(dataReader.GetString(4))
-                    lsstbnbkmi6.SubItems.Add(dataReader.GetInt64(5).ToString)
+                    objLSIAmusement = New ListViewItem()
+                    objLSIAmusement.Text = "教養娯楽"
+                    objLSIAmusement.SubItems().Add(dataReader.GetString(2))
+                    objLSIAmusement.SubItems().Add(dataReader.GetString(3))
+                    objLSIAmusement.SubItems().Add(dataReader.GetString(4))
+                    objLSIAmusement.SubItems.Add(dataReader.GetInt64(5).ToString)
                     '表にレコードを追加
-                    frmExpenditureDetails2X.支出明細テーブル.Items.Add(lsstbnbkmi6)
+                    frmExpenditureDetails2X.支出明細テーブル.Items.Add(objLSIAmusement)
                 End While
 
                 '家計簿支出明細Table硬帳用に選択
@@ -200,17 +200,17 @@ Public Class frmExpenditureDetails2Update
                 dataReader = command.ExecuteReader
 
                 '支出明細テーブル
-                Dim lsstbnbkmi7 As ListViewItem
+                Dim objLSIPet As ListViewItem
                 While dataReader.Read
 
-                    lsstbnbkmi7 = New ListViewItem()
-                    lsstbnbkmi7.Text = "ペット"
-                    lsstbnbkmi7.SubItems().Add(dataReader.GetString(2))
-                    lsstbnbkmi7.SubItems().Add(dataReader.GetString(3))
-                    lsstbnbkmi7.SubItems().Add(dataReader.GetString(4))
-                    lsstbnbkmi7.SubItems.Add(dataReader.GetInt64(5).ToString)
+                    objLSIPet = New ListViewItem()
+                    objLSIPet.Text = "ペット"
+                    objLSIPet.SubItems().Add(dataReader.GetString(2))
+                    objLSIPet.SubItems().Add(dataReader.GetString(3))
+                    objLSIPet.SubItems().Add(dataReader.GetString(4))
+                    objLSIPet.SubItems.Add(dataReader.GetInt64(5).ToString)
                     '表にレコードを追加
-                    frmExpenditureDetails2X.支出明細テーブル.Items.Add(lsstbnbkmi7)
+                    frmExpenditureDetails2X.支出明細テーブル.Items.Add(objLSIPet)
                 End While
 
                 '家計簿支出明細Table硬帳用に選択
@@ -222,17 +222,17 @@ Public Class frmExpenditureDetails2Update
                 dataReader = command.ExecuteReader
 
                 '支出明細テーブル
-                Dim lsstbnbkmi8 As ListViewItem
+                Dim objLSIOther As ListViewItem
                 While dataReader.Read
 
-                    lsstbnbkmi8 = New ListViewItem()
-                    lsstbnbkmi8.Text = "その他"
-                    lsstbnbkmi8.SubItems().Add(dataReader.GetString(2))
-                    lsstbnbkmi8.SubItems().Add(dataReader.GetString(3))
-                    lsstbnbkmi8.SubItems().Add(dataReader.GetString(4))
-                    lsstbnbkmi8.SubItems.Add(dataReader.GetInt64(5).ToString)
+                    objLSIOther = New ListViewItem()
+                    objLSIOther.Text = "その他"
+                    objLSIOther.SubItems().Add(dataReader.GetString(2))
+                    objLSIOther.SubItems().Add(dataReader.GetString(3))
+                    objLSIOther.SubItems().Add(dataReader.GetString(4))
+                    objLSIOther.SubItems.Add(dataReader.GetInt64(5).ToString)
                     '表にレコードを追加
-                    frmExpenditureDetails2X.支出明細テーブル.Items.Add(lsstbnbkmi8)
+                    frmExpenditureDetails2X.支出明細テーブル.Items.Add(objLSIOther)
                 End While
 
                 '接続を閉じる
@@ -290,7 +290,7 @@ Public Class frmExpenditureDetails2Update
     ''' button is enabled only while all three boxes are non-empty, so empty values never reach the
     ''' UPDATE.
     ''' </summary>
-    Private Sub 支出明細変更_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 支出明細変更.Click
+    Private Sub 支出明細変更_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 支出明細変更.Click
 
 
         Cursor.Current = Cursors.WaitCursor

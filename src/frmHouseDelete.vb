@@ -1,4 +1,4 @@
-Imports System.Data.SqlServerCe
+﻿Imports System.Data.SqlServerCe
 Imports System.IO
 
 ''' <summary>
@@ -17,8 +17,8 @@ Public Class frmHouseDelete
 
     '閉じたときの処理
     Private Sub frmHouseDelete_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        Dim MM As String
-        Dim lngFileDB As String
+        Dim strYear As String
+        Dim strFileDB As String
         Dim MyConnection As SqlCeConnection
         Dim MyCommand As SqlCeCommand
         Dim myReader As SqlCeDataReader
@@ -42,9 +42,9 @@ Public Class frmHouseDelete
 
                 ' This path resolves against the current working directory, not the program
                 ' folder. All three handlers rely on the same resolution to reach the same file.
-                lngFileDB = Path.GetFullPath("./Database1.sdf")
+                strFileDB = Path.GetFullPath("./Database1.sdf")
                 'データベースへ接続する
-                MyConnection.ConnectionString = "Data Source=" & lngFileDB & ";"
+                MyConnection.ConnectionString = "Data Source=" & strFileDB & ";"
 
                 MyConnection.Open()
 
@@ -53,24 +53,24 @@ Public Class frmHouseDelete
                 'レコード読み取り
                 myReader = MyCommand.ExecuteReader()
 
-                MM = Nothing
+                strYear = Nothing
 
                 ' Rows are ordered by Line1, which begins with the year, so rows of the same year
                 ' are adjacent. Comparing with the previous year alone adds each year once; for
                 ' example, 201501, 201502 and 201601 give 2015 and 2016.
                 Do While (myReader.Read)
 
-                    If MM = Nothing Then
+                    If strYear = Nothing Then
                         'まだ何も追加されていないので、最初の項目を追加
-                        MM = myReader.GetString(1)
-                        frmMainX.年.Items.Add(MM)
+                        strYear = myReader.GetString(1)
+                        frmMainX.年.Items.Add(strYear)
 
                     Else
                         '別の項目が追加される場合、追加できるかを確認する
-                        If MM <> myReader.GetString(1) Then
+                        If strYear <> myReader.GetString(1) Then
                             'まだ追加されていない場合、追加する
-                            MM = myReader.GetString(1)
-                            frmMainX.年.Items.Add(MM)
+                            strYear = myReader.GetString(1)
+                            frmMainX.年.Items.Add(strYear)
                         End If
                     End If
                 Loop
@@ -137,7 +137,7 @@ Public Class frmHouseDelete
     Private Sub frmHouseDelete_Load(ByVal sender As Object, _
      ByVal e As System.EventArgs) Handles MyBase.Load
         Dim strMyCommand As String
-        Dim lngFileDB As String
+        Dim strFileDB As String
         Dim MyConnection As SqlCeConnection
         Dim MyCommand As SqlCeCommand
         Dim myReader As SqlCeDataReader
@@ -149,9 +149,9 @@ Public Class frmHouseDelete
         Try
             MyConnection = New SqlCeConnection()
 
-            lngFileDB = Path.GetFullPath("./Database1.sdf")
+            strFileDB = Path.GetFullPath("./Database1.sdf")
             'データベースへ接続する
-            MyConnection.ConnectionString = "Data Source=" & lngFileDB & ";"
+            MyConnection.ConnectionString = "Data Source=" & strFileDB & ";"
 
             MyConnection.Open()
 
@@ -219,7 +219,7 @@ Public Class frmHouseDelete
         Dim i As Integer
         Dim Response As String
 
-        Dim lngFileDB As String
+        Dim strFileDB As String
         Dim MyConnection As SqlCeConnection
         Dim MyCommand As SqlCeCommand
         Dim myReader As SqlCeDataReader
@@ -257,9 +257,9 @@ Public Class frmHouseDelete
 
             MyConnection = New SqlCeConnection()
 
-            lngFileDB = Path.GetFullPath("./Database1.sdf")
+            strFileDB = Path.GetFullPath("./Database1.sdf")
             'データベースへ接続する
-            MyConnection.ConnectionString = "Data Source=" & lngFileDB & ";"
+            MyConnection.ConnectionString = "Data Source=" & strFileDB & ";"
 
             MyConnection.Open()
 
@@ -388,7 +388,7 @@ Public Class frmHouseDelete
 
             日付テーブル.Items.Clear()
 
-            MyConnection.ConnectionString = "Data Source=" & lngFileDB & ";"
+            MyConnection.ConnectionString = "Data Source=" & strFileDB & ";"
 
             MyConnection.Open()
 

@@ -1,4 +1,4 @@
-Imports System.Data.SqlServerCe
+﻿Imports System.Data.SqlServerCe
 Imports System.IO
 Imports System.Text.RegularExpressions
 
@@ -32,13 +32,13 @@ Public Class frmHouseInsert
 
                 Dim Command As New SqlCeCommand("SELECT * FROM DateTable ORDER BY Line1", cn)
                 Dim Reader As SqlCeDataReader = Command.ExecuteReader()
-                Dim MM As String = Nothing
+                Dim strYear As String = Nothing
 
                 ' Each year is added once, as in frmHouseDelete.
                 Do While Reader.Read()
-                    If MM = Nothing OrElse MM <> Reader.GetString(1) Then
-                        MM = Reader.GetString(1)
-                        frmMainX.年.Items.Add(MM)
+                    If strYear = Nothing OrElse strYear <> Reader.GetString(1) Then
+                        strYear = Reader.GetString(1)
+                        frmMainX.年.Items.Add(strYear)
                     End If
                 Loop
 

@@ -1,4 +1,4 @@
-Imports System.Data.SqlServerCe
+﻿Imports System.Data.SqlServerCe
 Imports System.IO
 Imports System.Text.RegularExpressions
 
@@ -22,8 +22,8 @@ Public Class frmIncomeInsert
 
                 ' GetFullPath resolves against the process's current directory, so the database
                 ' and log follow that directory.
-                Dim strDatabasePath3 As String = Path.GetFullPath("./Database1.sdf")
-                sqlCon.ConnectionString = "Data Source=" & strDatabasePath3 & ";"
+                Dim strDatabasePath As String = Path.GetFullPath("./Database1.sdf")
+                sqlCon.ConnectionString = "Data Source=" & strDatabasePath & ";"
                 sqlCon.Open()
 
                 ' The list was cleared above, so reading every row for strHouseDate rebuilds it
@@ -104,8 +104,8 @@ Public Class frmIncomeInsert
 
         Dim sqlCon As New SqlCeConnection
         Try
-            Dim strDatabasePath3 As String = Path.GetFullPath("./Database1.sdf")
-            sqlCon.ConnectionString = "Data Source=" & strDatabasePath3 & ";"
+            Dim strDatabasePath As String = Path.GetFullPath("./Database1.sdf")
+            sqlCon.ConnectionString = "Data Source=" & strDatabasePath & ";"
             sqlCon.Open()
 
             Dim sqlCmd As New SqlCeCommand("INSERT INTO IncomeTable(Line1,Line2,Line3) VALUES(@Line1,@Line2,@Line3)", sqlCon)
