@@ -1,4 +1,4 @@
-Imports System.Data.SqlServerCe
+﻿Imports System.Data.SqlServerCe
 Imports System.IO
 Imports System.IO.Path
 ''' <summary>
@@ -144,7 +144,7 @@ Public Class frmExpenditureDetails2
             objCmm = New SqlCeCommand("SELECT * FROM ExpenditureDetails1Table WHERE Line1=@Line1 AND Line2=@Line2 ORDER BY Line3", objCon)
             ' A Nothing strHouseDate is sent as an empty string instead.
             objCmm.Parameters.AddWithValue("@Line1", If(strHouseDate, ""))
-            objCmm.Parameters.AddWithValue("@Line2", CStr(strHouseDateDay))
+            objCmm.Parameters.AddWithValue("@Line2", strHouseDateDay)
 
             objDr = objCmm.ExecuteReader
 
@@ -166,7 +166,7 @@ Public Class frmExpenditureDetails2
 
             objCmm = New SqlCeCommand("SELECT * FROM ExpenditureDetails2Table WHERE Line1=@Line1 AND Line2=@Line2 ORDER BY Line3", objCon)
             objCmm.Parameters.AddWithValue("@Line1", If(strHouseDate, ""))
-            objCmm.Parameters.AddWithValue("@Line2", CStr(strHouseDateDay))
+            objCmm.Parameters.AddWithValue("@Line2", strHouseDateDay)
 
             objDr = objCmm.ExecuteReader
 
@@ -184,7 +184,7 @@ Public Class frmExpenditureDetails2
 
             objCmm = New SqlCeCommand("SELECT * FROM ExpenditureDetails3Table WHERE Line1=@Line1 AND Line2=@Line2 ORDER BY Line3", objCon)
             objCmm.Parameters.AddWithValue("@Line1", If(strHouseDate, ""))
-            objCmm.Parameters.AddWithValue("@Line2", CStr(strHouseDateDay))
+            objCmm.Parameters.AddWithValue("@Line2", strHouseDateDay)
 
             objDr = objCmm.ExecuteReader
 
@@ -202,7 +202,7 @@ Public Class frmExpenditureDetails2
 
             objCmm = New SqlCeCommand("SELECT * FROM ExpenditureDetails4Table WHERE Line1=@Line1 AND Line2=@Line2 ORDER BY Line3", objCon)
             objCmm.Parameters.AddWithValue("@Line1", If(strHouseDate, ""))
-            objCmm.Parameters.AddWithValue("@Line2", CStr(strHouseDateDay))
+            objCmm.Parameters.AddWithValue("@Line2", strHouseDateDay)
 
             objDr = objCmm.ExecuteReader
 
@@ -220,7 +220,7 @@ Public Class frmExpenditureDetails2
 
             objCmm = New SqlCeCommand("SELECT * FROM ExpenditureDetails5Table WHERE Line1=@Line1 AND Line2=@Line2 ORDER BY Line3", objCon)
             objCmm.Parameters.AddWithValue("@Line1", If(strHouseDate, ""))
-            objCmm.Parameters.AddWithValue("@Line2", CStr(strHouseDateDay))
+            objCmm.Parameters.AddWithValue("@Line2", strHouseDateDay)
 
             objDr = objCmm.ExecuteReader
 
@@ -238,7 +238,7 @@ Public Class frmExpenditureDetails2
 
             objCmm = New SqlCeCommand("SELECT * FROM ExpenditureDetails6Table WHERE Line1=@Line1 AND Line2=@Line2 ORDER BY Line3", objCon)
             objCmm.Parameters.AddWithValue("@Line1", If(strHouseDate, ""))
-            objCmm.Parameters.AddWithValue("@Line2", CStr(strHouseDateDay))
+            objCmm.Parameters.AddWithValue("@Line2", strHouseDateDay)
 
             objDr = objCmm.ExecuteReader
 
@@ -256,7 +256,7 @@ Public Class frmExpenditureDetails2
 
             objCmm = New SqlCeCommand("SELECT * FROM ExpenditureDetails7Table WHERE Line1=@Line1 AND Line2=@Line2 ORDER BY Line3", objCon)
             objCmm.Parameters.AddWithValue("@Line1", If(strHouseDate, ""))
-            objCmm.Parameters.AddWithValue("@Line2", CStr(strHouseDateDay))
+            objCmm.Parameters.AddWithValue("@Line2", strHouseDateDay)
 
             objDr = objCmm.ExecuteReader
 
@@ -274,7 +274,7 @@ Public Class frmExpenditureDetails2
 
             objCmm = New SqlCeCommand("SELECT * FROM ExpenditureDetails8Table WHERE Line1=@Line1 AND Line2=@Line2 ORDER BY Line3", objCon)
             objCmm.Parameters.AddWithValue("@Line1", If(strHouseDate, ""))
-            objCmm.Parameters.AddWithValue("@Line2", CStr(strHouseDateDay))
+            objCmm.Parameters.AddWithValue("@Line2", strHouseDateDay)
 
             objDr = objCmm.ExecuteReader
 
@@ -442,7 +442,7 @@ Public Class frmExpenditureDetails2
 
             objCmm = New SqlCeCommand("SELECT * FROM ExpenditureDetails1Table WHERE Line1=@Line1 AND Line2=@Line2 ORDER BY Line3", objCon)
             objCmm.Parameters.AddWithValue("@Line1", If(strHouseDate, ""))
-            objCmm.Parameters.AddWithValue("@Line2", CStr(strHouseDateDay))
+            objCmm.Parameters.AddWithValue("@Line2", strHouseDateDay)
 
             objDr = objCmm.ExecuteReader
 
@@ -460,7 +460,7 @@ Public Class frmExpenditureDetails2
 
             objCmm = New SqlCeCommand("SELECT * FROM ExpenditureDetails2Table WHERE Line1=@Line1 AND Line2=@Line2 ORDER BY Line3", objCon)
             objCmm.Parameters.AddWithValue("@Line1", If(strHouseDate, ""))
-            objCmm.Parameters.AddWithValue("@Line2", CStr(strHouseDateDay))
+            objCmm.Parameters.AddWithValue("@Line2", strHouseDateDay)
 
             objDr = objCmm.ExecuteReader
 
@@ -478,7 +478,7 @@ Public Class frmExpenditureDetails2
 
             objCmm = New SqlCeCommand("SELECT * FROM ExpenditureDetails3Table WHERE Line1=@Line1 AND Line2=@Line2 ORDER BY Line3", objCon)
             objCmm.Parameters.AddWithValue("@Line1", If(strHouseDate, ""))
-            objCmm.Parameters.AddWithValue("@Line2", CStr(strHouseDateDay))
+            objCmm.Parameters.AddWithValue("@Line2", strHouseDateDay)
 
             objDr = objCmm.ExecuteReader
 
@@ -496,7 +496,7 @@ Public Class frmExpenditureDetails2
 
             objCmm = New SqlCeCommand("SELECT * FROM ExpenditureDetails4Table WHERE Line1=@Line1 AND Line2=@Line2 ORDER BY Line3", objCon)
             objCmm.Parameters.AddWithValue("@Line1", If(strHouseDate, ""))
-            objCmm.Parameters.AddWithValue("@Line2", CStr(strHouseDateDay))
+            objCmm.Parameters.AddWithValue("@Line2", strHouseDateDay)
 
             objDr = objCmm.ExecuteReader
 
@@ -514,7 +514,7 @@ Public Class frmExpenditureDetails2
 
             objCmm = New SqlCeCommand("SELECT * FROM ExpenditureDetails5Table WHERE Line1=@Line1 AND Line2=@Line2 ORDER BY Line3", objCon)
             objCmm.Parameters.AddWithValue("@Line1", If(strHouseDate, ""))
-            objCmm.Parameters.AddWithValue("@Line2", CStr(strHouseDateDay))
+            objCmm.Parameters.AddWithValue("@Line2", strHouseDateDay)
 
             objDr = objCmm.ExecuteReader
 
@@ -532,7 +532,7 @@ Public Class frmExpenditureDetails2
 
             objCmm = New SqlCeCommand("SELECT * FROM ExpenditureDetails6Table WHERE Line1=@Line1 AND Line2=@Line2 ORDER BY Line3", objCon)
             objCmm.Parameters.AddWithValue("@Line1", If(strHouseDate, ""))
-            objCmm.Parameters.AddWithValue("@Line2", CStr(strHouseDateDay))
+            objCmm.Parameters.AddWithValue("@Line2", strHouseDateDay)
 
             objDr = objCmm.ExecuteReader
 
@@ -550,7 +550,7 @@ Public Class frmExpenditureDetails2
 
             objCmm = New SqlCeCommand("SELECT * FROM ExpenditureDetails7Table WHERE Line1=@Line1 AND Line2=@Line2 ORDER BY Line3", objCon)
             objCmm.Parameters.AddWithValue("@Line1", If(strHouseDate, ""))
-            objCmm.Parameters.AddWithValue("@Line2", CStr(strHouseDateDay))
+            objCmm.Parameters.AddWithValue("@Line2", strHouseDateDay)
 
             objDr = objCmm.ExecuteReader
 
@@ -568,7 +568,7 @@ Public Class frmExpenditureDetails2
 
             objCmm = New SqlCeCommand("SELECT * FROM ExpenditureDetails8Table WHERE Line1=@Line1 AND Line2=@Line2 ORDER BY Line3", objCon)
             objCmm.Parameters.AddWithValue("@Line1", If(strHouseDate, ""))
-            objCmm.Parameters.AddWithValue("@Line2", CStr(strHouseDateDay))
+            objCmm.Parameters.AddWithValue("@Line2", strHouseDateDay)
 
             objDr = objCmm.ExecuteReader
 

@@ -1,4 +1,4 @@
-''' <summary>
+﻿''' <summary>
 ''' Dialog that saves one expense row per click into the category table chosen in ComboBox1. On
 ''' close it rebuilds the parent's list for the day if anything was saved.
 ''' </summary>
@@ -242,7 +242,7 @@ Public Class frmExpenditureDetails2Insert
                     TextFile.Close()
                 End If
 
-                Dim intX As Integer = MsgBox(ex.Message, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "メッセージ")
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "メッセージ")
 
             End Try
 
@@ -393,14 +393,14 @@ Public Class frmExpenditureDetails2Insert
                 TextFile.Close()
             End If
 
-            Dim intX As Integer = MsgBox(ex.Message, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "メッセージ")
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "メッセージ")
 
         End Try
 
         Cursor.Current = Cursors.Default
 
         If blnInserted Then
-            Dim intY As Integer = MsgBox("支出明細登録が完了しました。", MsgBoxStyle.OkOnly, "メッセージ")
+            MsgBox("支出明細登録が完了しました。", MsgBoxStyle.OkOnly, "メッセージ")
         End If
 
     End Sub
@@ -453,7 +453,7 @@ Public Class frmExpenditureDetails2Insert
         ' finds no match and disables the button.
         If System.Text.RegularExpressions.Regex.IsMatch(個数.Text, "[^0-9]+") Then
             個数.Text = ""
-            Dim intX As Integer = MsgBox("数字以外の文字は入力できません。", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "メッセージ")
+            MsgBox("数字以外の文字は入力できません。", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "メッセージ")
         End If
 
         If 内容.Text.Length = Nothing Or 個数.Text.Length = Nothing Or 金額.Text.Length = Nothing Then
@@ -468,7 +468,7 @@ Public Class frmExpenditureDetails2Insert
 
         If System.Text.RegularExpressions.Regex.IsMatch(金額.Text, "[^0-9]+") Then
             金額.Text = ""
-            Dim intX As Integer = MsgBox("数字以外の文字は入力できません。", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "メッセージ")
+            MsgBox("数字以外の文字は入力できません。", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "メッセージ")
         End If
 
         If 内容.Text.Length = Nothing Or 個数.Text.Length = Nothing Or 金額.Text.Length = Nothing Then
@@ -484,7 +484,7 @@ Public Class frmExpenditureDetails2Insert
         ' saved here matches the reload only while these two values stay unchanged. A null
         ' strHouseDate is sent as an empty string.
         objCommand.Parameters.AddWithValue("@Line1", If(strHouseDate, ""))
-        objCommand.Parameters.AddWithValue("@Line2", If(CStr(strHouseDateDay), ""))
+        objCommand.Parameters.AddWithValue("@Line2", If(strHouseDateDay, ""))
     End Sub
 
     Private Sub SetInsertParameters(objCommand As System.Data.SqlServerCe.SqlCeCommand)

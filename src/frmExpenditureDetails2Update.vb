@@ -58,7 +58,7 @@ Public Class frmExpenditureDetails2Update
                 ' Line3, not sorted across the whole day. Both filters must match the day the
                 ' parent list shows; Line2 is compared as text.
                 command.Parameters.AddWithValue("@Line1", strHouseDate)
-                command.Parameters.AddWithValue("@Line2", CStr(strHouseDateDay))
+                command.Parameters.AddWithValue("@Line2", strHouseDateDay)
 
                 dataReader = command.ExecuteReader
 
@@ -85,7 +85,7 @@ Public Class frmExpenditureDetails2Update
                 command = New SqlCeCommand("SELECT * FROM ExpenditureDetails2Table WHERE Line1=@Line1 AND Line2=@Line2 ORDER BY Line3" _
                                             , connection)
                 command.Parameters.AddWithValue("@Line1", strHouseDate)
-                command.Parameters.AddWithValue("@Line2", CStr(strHouseDateDay))
+                command.Parameters.AddWithValue("@Line2", strHouseDateDay)
 
                 dataReader = command.ExecuteReader
 
@@ -107,7 +107,7 @@ Public Class frmExpenditureDetails2Update
                 command = New SqlCeCommand("SELECT * FROM ExpenditureDetails3Table WHERE Line1=@Line1 AND Line2=@Line2 ORDER BY Line3" _
                                             , connection)
                 command.Parameters.AddWithValue("@Line1", strHouseDate)
-                command.Parameters.AddWithValue("@Line2", CStr(strHouseDateDay))
+                command.Parameters.AddWithValue("@Line2", strHouseDateDay)
 
                 dataReader = command.ExecuteReader
 
@@ -129,7 +129,7 @@ Public Class frmExpenditureDetails2Update
                 command = New SqlCeCommand("SELECT * FROM ExpenditureDetails4Table WHERE Line1=@Line1 AND Line2=@Line2 ORDER BY Line3" _
                                             , connection)
                 command.Parameters.AddWithValue("@Line1", strHouseDate)
-                command.Parameters.AddWithValue("@Line2", CStr(strHouseDateDay))
+                command.Parameters.AddWithValue("@Line2", strHouseDateDay)
 
                 dataReader = command.ExecuteReader
 
@@ -151,7 +151,7 @@ Public Class frmExpenditureDetails2Update
                 command = New SqlCeCommand("SELECT * FROM ExpenditureDetails5Table WHERE Line1=@Line1 AND Line2=@Line2 ORDER BY Line3" _
                                             , connection)
                 command.Parameters.AddWithValue("@Line1", strHouseDate)
-                command.Parameters.AddWithValue("@Line2", CStr(strHouseDateDay))
+                command.Parameters.AddWithValue("@Line2", strHouseDateDay)
 
                 dataReader = command.ExecuteReader
 
@@ -173,7 +173,7 @@ Public Class frmExpenditureDetails2Update
                 command = New SqlCeCommand("SELECT * FROM ExpenditureDetails6Table WHERE Line1=@Line1 AND Line2=@Line2 ORDER BY Line3" _
                                             , connection)
                 command.Parameters.AddWithValue("@Line1", strHouseDate)
-                command.Parameters.AddWithValue("@Line2", CStr(strHouseDateDay))
+                command.Parameters.AddWithValue("@Line2", strHouseDateDay)
 
                 dataReader = command.ExecuteReader
 
@@ -195,7 +195,7 @@ Public Class frmExpenditureDetails2Update
                 command = New SqlCeCommand("SELECT * FROM ExpenditureDetails7Table WHERE Line1=@Line1 AND Line2=@Line2 ORDER BY Line3" _
                                             , connection)
                 command.Parameters.AddWithValue("@Line1", strHouseDate)
-                command.Parameters.AddWithValue("@Line2", CStr(strHouseDateDay))
+                command.Parameters.AddWithValue("@Line2", strHouseDateDay)
 
                 dataReader = command.ExecuteReader
 
@@ -217,7 +217,7 @@ Public Class frmExpenditureDetails2Update
                 command = New SqlCeCommand("SELECT * FROM ExpenditureDetails8Table WHERE Line1=@Line1 AND Line2=@Line2 ORDER BY Line3" _
                                             , connection)
                 command.Parameters.AddWithValue("@Line1", strHouseDate)
-                command.Parameters.AddWithValue("@Line2", CStr(strHouseDateDay))
+                command.Parameters.AddWithValue("@Line2", strHouseDateDay)
 
                 dataReader = command.ExecuteReader
 
@@ -481,11 +481,8 @@ Public Class frmExpenditureDetails2Update
     '個数
     Private Sub 個数_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles 個数.TextChanged
 
-        '数字のみ
-        Dim strNumber As String = Me.個数.Text
-
         '数字以外の場合
-        If Regex.IsMatch(strNumber, "[^0-9]+") Then
+        If Regex.IsMatch(Me.個数.Text, "[^0-9]+") Then
             '空白
             Me.個数.Text = ""
             '通知
@@ -507,11 +504,8 @@ Public Class frmExpenditureDetails2Update
     '金額
     Private Sub 金額_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles 金額.TextChanged
 
-        '数字のみ
-        Dim strNumber As String = Me.金額.Text
-
         '数字以外の場合
-        If Regex.IsMatch(strNumber, "[^0-9]+") Then
+        If Regex.IsMatch(Me.金額.Text, "[^0-9]+") Then
             '空白
             Me.金額.Text = ""
             '通知

@@ -136,7 +136,6 @@ Public Class frmHouseDelete
     '表示時
     Private Sub frmHouseDelete_Load(ByVal sender As Object, _
      ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim strMyCommand As String
         Dim strFileDB As String
         Dim MyConnection As SqlCeConnection
         Dim MyCommand As SqlCeCommand
@@ -155,10 +154,8 @@ Public Class frmHouseDelete
 
             MyConnection.Open()
 
-            strMyCommand = "SELECT * FROM DateTable ORDER BY Line1"
-
             MyCommand = New SqlCeCommand( _
-             strMyCommand, MyConnection)
+             "SELECT * FROM DateTable ORDER BY Line1", MyConnection)
 
             'レコード読み取り
             myReader = MyCommand.ExecuteReader()
@@ -237,7 +234,7 @@ Public Class frmHouseDelete
             '複数か否か
             If 日付テーブル.SelectedItems.Count = 1 Then
                 '削除確認 1個の場合
-                Response = MsgBox("家計簿「" & 日付テーブル.SelectedItems(0).Text & 日付テーブル.SelectedItems(0).SubItems(1).Text.ToString.PadLeft(2, "0"c) & "」を削除してもよろしいですか？", MsgBoxStyle.YesNo, "メッセージ")
+                Response = MsgBox("家計簿「" & 日付テーブル.SelectedItems(0).Text & 日付テーブル.SelectedItems(0).SubItems(1).Text.PadLeft(2, "0"c) & "」を削除してもよろしいですか？", MsgBoxStyle.YesNo, "メッセージ")
             Else
                 '削除確認 複数の場合
                 Response = MsgBox("これらの" & CStr(日付テーブル.SelectedItems.Count) & "個のレコードを削除してもよろしいですか？", _
@@ -275,7 +272,7 @@ Public Class frmHouseDelete
                 ' The key is the year text followed by the month padded to two digits, so year
                 ' "2015" and month "3" give "201503". It must match how Line1 was stored, or no
                 ' rows are deleted and no error is raised.
-                MyCommand.Parameters.AddWithValue("@Line1", 日付テーブル.SelectedItems(i - 1).Text & 日付テーブル.SelectedItems(i - 1).SubItems(1).Text.ToString.PadLeft(2, "0"c))
+                MyCommand.Parameters.AddWithValue("@Line1", 日付テーブル.SelectedItems(i - 1).Text & 日付テーブル.SelectedItems(i - 1).SubItems(1).Text.PadLeft(2, "0"c))
                 MyCommand.ExecuteNonQuery()
 
 
@@ -283,7 +280,7 @@ Public Class frmHouseDelete
                 "DELETE FROM ExpenditureTable " & _
                 " WHERE Line1=@Line1", _
                 MyConnection)
-                MyCommand.Parameters.AddWithValue("@Line1", 日付テーブル.SelectedItems(i - 1).Text & 日付テーブル.SelectedItems(i - 1).SubItems(1).Text.ToString.PadLeft(2, "0"c))
+                MyCommand.Parameters.AddWithValue("@Line1", 日付テーブル.SelectedItems(i - 1).Text & 日付テーブル.SelectedItems(i - 1).SubItems(1).Text.PadLeft(2, "0"c))
 
                 MyCommand.ExecuteNonQuery()
 
@@ -292,7 +289,7 @@ Public Class frmHouseDelete
                 "DELETE FROM FixExpenditureTable " & _
                 " WHERE Line1=@Line1", _
                 MyConnection)
-                MyCommand.Parameters.AddWithValue("@Line1", 日付テーブル.SelectedItems(i - 1).Text & 日付テーブル.SelectedItems(i - 1).SubItems(1).Text.ToString.PadLeft(2, "0"c))
+                MyCommand.Parameters.AddWithValue("@Line1", 日付テーブル.SelectedItems(i - 1).Text & 日付テーブル.SelectedItems(i - 1).SubItems(1).Text.PadLeft(2, "0"c))
 
                 MyCommand.ExecuteNonQuery()
 
@@ -300,7 +297,7 @@ Public Class frmHouseDelete
                 "DELETE FROM ExpenditureDetails1Table " & _
                 " WHERE Line1=@Line1", _
                 MyConnection)
-                MyCommand.Parameters.AddWithValue("@Line1", 日付テーブル.SelectedItems(i - 1).Text & 日付テーブル.SelectedItems(i - 1).SubItems(1).Text.ToString.PadLeft(2, "0"c))
+                MyCommand.Parameters.AddWithValue("@Line1", 日付テーブル.SelectedItems(i - 1).Text & 日付テーブル.SelectedItems(i - 1).SubItems(1).Text.PadLeft(2, "0"c))
 
                 MyCommand.ExecuteNonQuery()
 
@@ -308,7 +305,7 @@ Public Class frmHouseDelete
                 "DELETE FROM ExpenditureDetails2Table " & _
                 " WHERE Line1=@Line1", _
                 MyConnection)
-                MyCommand.Parameters.AddWithValue("@Line1", 日付テーブル.SelectedItems(i - 1).Text & 日付テーブル.SelectedItems(i - 1).SubItems(1).Text.ToString.PadLeft(2, "0"c))
+                MyCommand.Parameters.AddWithValue("@Line1", 日付テーブル.SelectedItems(i - 1).Text & 日付テーブル.SelectedItems(i - 1).SubItems(1).Text.PadLeft(2, "0"c))
 
                 MyCommand.ExecuteNonQuery()
 
@@ -316,7 +313,7 @@ Public Class frmHouseDelete
                 "DELETE FROM ExpenditureDetails3Table " & _
                 " WHERE Line1=@Line1", _
                 MyConnection)
-                MyCommand.Parameters.AddWithValue("@Line1", 日付テーブル.SelectedItems(i - 1).Text & 日付テーブル.SelectedItems(i - 1).SubItems(1).Text.ToString.PadLeft(2, "0"c))
+                MyCommand.Parameters.AddWithValue("@Line1", 日付テーブル.SelectedItems(i - 1).Text & 日付テーブル.SelectedItems(i - 1).SubItems(1).Text.PadLeft(2, "0"c))
 
                 MyCommand.ExecuteNonQuery()
 
@@ -324,7 +321,7 @@ Public Class frmHouseDelete
                 "DELETE FROM ExpenditureDetails4Table " & _
                 " WHERE Line1=@Line1", _
                 MyConnection)
-                MyCommand.Parameters.AddWithValue("@Line1", 日付テーブル.SelectedItems(i - 1).Text & 日付テーブル.SelectedItems(i - 1).SubItems(1).Text.ToString.PadLeft(2, "0"c))
+                MyCommand.Parameters.AddWithValue("@Line1", 日付テーブル.SelectedItems(i - 1).Text & 日付テーブル.SelectedItems(i - 1).SubItems(1).Text.PadLeft(2, "0"c))
 
                 MyCommand.ExecuteNonQuery()
 
@@ -332,7 +329,7 @@ Public Class frmHouseDelete
                 "DELETE FROM ExpenditureDetails5Table " & _
                 " WHERE Line1=@Line1", _
                 MyConnection)
-                MyCommand.Parameters.AddWithValue("@Line1", 日付テーブル.SelectedItems(i - 1).Text & 日付テーブル.SelectedItems(i - 1).SubItems(1).Text.ToString.PadLeft(2, "0"c))
+                MyCommand.Parameters.AddWithValue("@Line1", 日付テーブル.SelectedItems(i - 1).Text & 日付テーブル.SelectedItems(i - 1).SubItems(1).Text.PadLeft(2, "0"c))
 
                 MyCommand.ExecuteNonQuery()
 
@@ -340,7 +337,7 @@ Public Class frmHouseDelete
                 "DELETE FROM ExpenditureDetails6Table " & _
                 " WHERE Line1=@Line1", _
                 MyConnection)
-                MyCommand.Parameters.AddWithValue("@Line1", 日付テーブル.SelectedItems(i - 1).Text & 日付テーブル.SelectedItems(i - 1).SubItems(1).Text.ToString.PadLeft(2, "0"c))
+                MyCommand.Parameters.AddWithValue("@Line1", 日付テーブル.SelectedItems(i - 1).Text & 日付テーブル.SelectedItems(i - 1).SubItems(1).Text.PadLeft(2, "0"c))
 
                 MyCommand.ExecuteNonQuery()
 
@@ -348,7 +345,7 @@ Public Class frmHouseDelete
                 "DELETE FROM ExpenditureDetails7Table " & _
                 " WHERE Line1=@Line1", _
                 MyConnection)
-                MyCommand.Parameters.AddWithValue("@Line1", 日付テーブル.SelectedItems(i - 1).Text & 日付テーブル.SelectedItems(i - 1).SubItems(1).Text.ToString.PadLeft(2, "0"c))
+                MyCommand.Parameters.AddWithValue("@Line1", 日付テーブル.SelectedItems(i - 1).Text & 日付テーブル.SelectedItems(i - 1).SubItems(1).Text.PadLeft(2, "0"c))
 
                 MyCommand.ExecuteNonQuery()
 
@@ -356,7 +353,7 @@ Public Class frmHouseDelete
                 "DELETE FROM ExpenditureDetails8Table " & _
                 " WHERE Line1=@Line1", _
                 MyConnection)
-                MyCommand.Parameters.AddWithValue("@Line1", 日付テーブル.SelectedItems(i - 1).Text & 日付テーブル.SelectedItems(i - 1).SubItems(1).Text.ToString.PadLeft(2, "0"c))
+                MyCommand.Parameters.AddWithValue("@Line1", 日付テーブル.SelectedItems(i - 1).Text & 日付テーブル.SelectedItems(i - 1).SubItems(1).Text.PadLeft(2, "0"c))
 
                 MyCommand.ExecuteNonQuery()
 
@@ -365,7 +362,7 @@ Public Class frmHouseDelete
                 "DELETE FROM TotalTable " & _
                 " WHERE Line1=@Line1", _
                 MyConnection)
-                MyCommand.Parameters.AddWithValue("@Line1", 日付テーブル.SelectedItems(i - 1).Text & 日付テーブル.SelectedItems(i - 1).SubItems(1).Text.ToString.PadLeft(2, "0"c))
+                MyCommand.Parameters.AddWithValue("@Line1", 日付テーブル.SelectedItems(i - 1).Text & 日付テーブル.SelectedItems(i - 1).SubItems(1).Text.PadLeft(2, "0"c))
 
                 MyCommand.ExecuteNonQuery()
 
@@ -376,7 +373,7 @@ Public Class frmHouseDelete
                 MyConnection)
                 ' DateTable goes last. Each DELETE commits on its own, so if an earlier one
                 ' throws, the month stays listed and can be selected again.
-                MyCommand.Parameters.AddWithValue("@Line1", 日付テーブル.SelectedItems(i - 1).Text & 日付テーブル.SelectedItems(i - 1).SubItems(1).Text.ToString.PadLeft(2, "0"c))
+                MyCommand.Parameters.AddWithValue("@Line1", 日付テーブル.SelectedItems(i - 1).Text & 日付テーブル.SelectedItems(i - 1).SubItems(1).Text.PadLeft(2, "0"c))
 
                 MyCommand.ExecuteNonQuery()
 
