@@ -180,70 +180,70 @@ Public Class frmFixExpenditure
     Private Sub 家賃_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles 家賃.KeyPress
         ' Enter (character 13) moves focus forward through the tab stops and wraps after the last
         ' box. Handled stops the key from reaching the box.
-        If e.KeyChar = ChrW(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Me.SelectNextControl(sender, True, True, True, True)
             e.Handled = True
         End If
     End Sub
 
     Private Sub 水道_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles 水道.KeyPress
-        If e.KeyChar = ChrW(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Me.SelectNextControl(sender, True, True, True, True)
             e.Handled = True
         End If
     End Sub
 
     Private Sub 電気_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles 電気.KeyPress
-        If e.KeyChar = ChrW(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Me.SelectNextControl(sender, True, True, True, True)
             e.Handled = True
         End If
     End Sub
 
     Private Sub ガス_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ガス.KeyPress
-        If e.KeyChar = ChrW(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Me.SelectNextControl(sender, True, True, True, True)
             e.Handled = True
         End If
     End Sub
 
     Private Sub NHK_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles NHK.KeyPress
-        If e.KeyChar = ChrW(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Me.SelectNextControl(sender, True, True, True, True)
             e.Handled = True
         End If
     End Sub
 
     Private Sub 電話_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles 電話.KeyPress
-        If e.KeyChar = ChrW(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Me.SelectNextControl(sender, True, True, True, True)
             e.Handled = True
         End If
     End Sub
 
     Private Sub 新聞_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles 新聞.KeyPress
-        If e.KeyChar = ChrW(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Me.SelectNextControl(sender, True, True, True, True)
             e.Handled = True
         End If
     End Sub
 
     Private Sub 携帯電話_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles 携帯電話.KeyPress
-        If e.KeyChar = ChrW(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Me.SelectNextControl(sender, True, True, True, True)
             e.Handled = True
         End If
     End Sub
 
     Private Sub インターネット_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles インターネット.KeyPress
-        If e.KeyChar = ChrW(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Me.SelectNextControl(sender, True, True, True, True)
             e.Handled = True
         End If
     End Sub
 
     Private Sub スカパーe2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles スカパーe2.KeyPress
-        If e.KeyChar = ChrW(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Me.SelectNextControl(sender, True, True, True, True)
             e.Handled = True
         End If

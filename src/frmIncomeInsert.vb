@@ -149,7 +149,7 @@ Public Class frmIncomeInsert
     End Sub
 
     Private Sub 内容_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles 内容.KeyPress
-        If e.KeyChar = Chr(13) Then '指定されたキーがリターンの場合
+        If e.KeyChar = ControlChars.Cr Then '指定されたキーがリターンの場合
             ' Handled keeps the Enter character from reaching the text box.
             Me.SelectNextControl(DirectCast(sender, Control), True, True, True, True)
             e.Handled = True
@@ -157,7 +157,7 @@ Public Class frmIncomeInsert
     End Sub
 
     Private Sub 金額_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles 金額.KeyPress
-        If e.KeyChar = Chr(13) Then '指定されたキーがリターンの場合
+        If e.KeyChar = ControlChars.Cr Then '指定されたキーがリターンの場合
             Me.SelectNextControl(DirectCast(sender, Control), True, True, True, True)
             e.Handled = True
         End If

@@ -104,7 +104,7 @@ Public Class frmIncomeUpdate
     End Sub
 
     Private Sub 内容_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles 内容.KeyPress, 金額.KeyPress
-        If e.KeyChar = Chr(13) Then '指定されたキーがリターンの場合
+        If e.KeyChar = ControlChars.Cr Then '指定されたキーがリターンの場合
             Me.SelectNextControl(DirectCast(sender, Control), True, True, True, True)
             e.Handled = True
         End If
