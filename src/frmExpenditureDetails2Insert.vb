@@ -1,13 +1,10 @@
-﻿''' <summary>
+''' <summary>
 ''' Dialog that saves one expense row per click into the category table chosen in ComboBox1. On
 ''' close it rebuilds the parent's list for the day if anything was saved.
 ''' </summary>
 Public Class frmExpenditureDetails2Insert
     Dim TextFile As IO.StreamWriter
-    ''' <summary>
-    ''' Nothing here means 0.
-    ''' </summary>
-    Dim intInsertCheck As Integer = Nothing
+    Dim intInsertCheck As Integer = 0
 
     Private Sub frmExpenditureDetails2Insert_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
 
@@ -436,10 +433,9 @@ Public Class frmExpenditureDetails2Insert
     End Sub
 
     Private Sub 内容_TextChanged(sender As Object, e As EventArgs) Handles 内容.TextChanged
-        ' Length = Nothing compares against 0. The button is enabled only when all three fields
-        ' are non-empty. A field of spaces counts as filled, though the insert trims it to an
-        ' empty string.
-        If 内容.Text.Length = Nothing Or 個数.Text.Length = Nothing Or 金額.Text.Length = Nothing Then
+        ' The button is enabled only when all three fields are non-empty. A field of spaces counts
+        ' as filled, though the insert trims it to an empty string.
+        If 内容.Text.Length = 0 Or 個数.Text.Length = 0 Or 金額.Text.Length = 0 Then
             支出明細登録.Enabled = False
         Else
             支出明細登録.Enabled = True
@@ -456,7 +452,7 @@ Public Class frmExpenditureDetails2Insert
             MsgBox("数字以外の文字は入力できません。", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "メッセージ")
         End If
 
-        If 内容.Text.Length = Nothing Or 個数.Text.Length = Nothing Or 金額.Text.Length = Nothing Then
+        If 内容.Text.Length = 0 Or 個数.Text.Length = 0 Or 金額.Text.Length = 0 Then
             支出明細登録.Enabled = False
         Else
             支出明細登録.Enabled = True
@@ -471,7 +467,7 @@ Public Class frmExpenditureDetails2Insert
             MsgBox("数字以外の文字は入力できません。", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "メッセージ")
         End If
 
-        If 内容.Text.Length = Nothing Or 個数.Text.Length = Nothing Or 金額.Text.Length = Nothing Then
+        If 内容.Text.Length = 0 Or 個数.Text.Length = 0 Or 金額.Text.Length = 0 Then
             支出明細登録.Enabled = False
         Else
             支出明細登録.Enabled = True

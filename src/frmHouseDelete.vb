@@ -1,4 +1,4 @@
-﻿Imports System.Data.SqlServerCe
+Imports System.Data.SqlServerCe
 Imports System.IO
 
 ''' <summary>

@@ -1,4 +1,3 @@
-Imports System.Data.SqlClient
 Imports System.IO
 Imports System.Data.SqlServerCe
 Public Class frmIncome
